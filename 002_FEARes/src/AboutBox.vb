@@ -1,0 +1,2 @@
+Partial Class AboutBox
+End Class

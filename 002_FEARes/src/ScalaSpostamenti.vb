@@ -1,0 +1,31 @@
+Imports FEA_Res.Modulo1_Grafica
+Imports FEA_Res.Modulo1
+
+Public Class ScalaSpostamenti
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chiudi.Click
+
+        FormPrincipaleAcceso = "SI"
+        Me.Visible = False
+
+    End Sub
+
+    Private Sub ScalaSpostamenti_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        Me.ScalaText.Text = Str$(FattScalaSpost)
+
+    End Sub
+
+    Private Sub Accetta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Accetta.Click
+
+        ' Val reads only a leading number, so text without one sets the factor to 0.
+        FattScalaSpost = Val(Me.ScalaText.Text)
+    End Sub
+
+    Private Sub ResetButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ResetButton.Click
+
+        ' Maximum displacement draws as Height/7.5 pixels, e.g. 600/7.5 = 80 for 0.02 gives 4000.
+        FattScalaSpost = Principale.Height / 7.5 / MaxDisplacement
+
+    End Sub
+End Class
