@@ -65,8 +65,8 @@ Public Class AddElemForm
         For a = 1 To 4
             QQGridTot = QQGridTot + QQ1Grid(a) + QQ2Grid(a)
         Next a
-        ' Integration runs only when the eight coordinates do not sum to zero, yet the element
-        ' count still grows below.
+        ' Integration, which adds the element, runs only when the eight coordinates do not sum to
+        ' zero.
         If QQGridTot <> 0 Then
             Nr1ElMesh = 1 : Nr2ElMesh = 1
             Call IntegrazioneGriglia1Elem(Pto1Grid, Pto2Grid, Pto3Grid, _
@@ -80,17 +80,6 @@ Public Class AddElemForm
 
         Inserzione = "" : FEAInput.Refresh()
         Nr4Pti = 0
-
-        ' Sizes come from the count before the new element, so these calls must stay above the
-        ' increment.
-        RiDimIntVettore(NrElem + 1, NrElem + 2, TipoEl, TipoEl)
-        RiDimIntVettore(NrElem + 1, NrElem + 2, MatElem, MatElem)
-        RidimSingleVettore(NrElem + 1, NrElem + 2, Sovracc1V, Sovracc1V)
-        RidimSingleVettore(NrElem + 1, NrElem + 2, Sovracc2V, Sovracc2V)
-        RidimSingleVettore(NrElem + 1, NrElem + 2, Sovracc1H, Sovracc1H)
-        RidimSingleVettore(NrElem + 1, NrElem + 2, Sovracc2H, Sovracc2H)
-
-        NrElem = NrElem + 1
 
         ' ReDim without Preserve clears every element and point mark.
         ReDim ElSegnato(NrElem + 1)

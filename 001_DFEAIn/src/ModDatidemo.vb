@@ -1277,6 +1277,11 @@ Module ModDatidemo
         '-----------------------------------------------------------
         ' FASE 3 SURCHARGES
         '-----------------------------------------------------------
+        ' The count follows the elements loaded now, whatever was read from the file.
+        NrElemCarichi = 0
+        For j5 = 1 To NrElem
+            If Sovracc1H(j5) <> 0 Or Sovracc2H(j5) <> 0 Or Sovracc1V(j5) <> 0 Or Sovracc2V(j5) <> 0 Then NrElemCarichi = NrElemCarichi + 1
+        Next j5
         If NrElemCarichi = 0 Then
             xn = "NO_Elements_With_External_Surcharge"
             PrintLine(NF0, xn)
@@ -1324,18 +1329,15 @@ Module ModDatidemo
                 bxx = 0
                 If Math.Abs(Sovracc1H(j5)) > Math.Abs(Sovracc2H(j5)) Then
                     bxx = 1 / 3 * D2
-                    If Sovracc1H(j5) < 0 Then bxx = -bxx
                 End If
 
                 cxx = 0
                 If Math.Abs(Sovracc2H(j5)) > Math.Abs(Sovracc1H(j5)) Then
                     cxx = 1 / 3 * D2
-                    If Sovracc2H(j5) < 0 Then cxx = -cxx
                 End If
 
                 'vale per il baricentro del trapezio dei carichi elemento
                 axx = D2 * 2 / 3
-                If Sovracc1H(j5) + Sovracc2H(j5) < 0 Then axx = -axx
 
                 ' The uniform part goes 1/6, 2/3 and 1/6 to end node, midside node and end node.
                 ' The triangular part puts 1/3 of D2 on the larger end, 2/3 on the midside node
@@ -1368,10 +1370,10 @@ Module ModDatidemo
                 End If
 
                 temp = 0
-                Gama = XP(ELEM(j5, 5)) - XP(ELEM(j5, 3))
+                Gama = XP(ELEM(j5, 7)) - XP(ELEM(j5, 1))
 
                 If Sovracc1V(j5) + Sovracc2V(j5) < 0 Then
-                    Gama = XP(ELEM(j5, 7)) - XP(ELEM(j5, 1))
+                    Gama = XP(ELEM(j5, 5)) - XP(ELEM(j5, 3))
                 End If
 
                 D1 = axx * Gama
@@ -1382,18 +1384,15 @@ Module ModDatidemo
                 bxx = 0
                 If Math.Abs(Sovracc1V(j5)) > Math.Abs(Sovracc2V(j5)) Then
                     bxx = 1 / 3 * D2
-                    If Sovracc1V(j5) < 0 Then bxx = -bxx
                 End If
 
                 cxx = 0
 
                 If Math.Abs(Sovracc2V(j5)) > Math.Abs(Sovracc1V(j5)) Then
                     cxx = 1 / 3 * D2
-                    If Sovracc2V(j5) < 0 Then cxx = -cxx
                 End If
 
                 axx = D2 * 2 / 3
-                If Sovracc1V(j5) + Sovracc2V(j5) < 0 Then axx = -axx
 
                 CarA = D1 / 6 + bxx
                 CarB = D1 / 6 + cxx
