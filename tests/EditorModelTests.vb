@@ -1,0 +1,224 @@
+Imports System.Collections.Generic
+Imports System.Linq
+Imports System.Windows.Forms
+Imports DFEAIn
+
+' The input editor's model: the shipped samples read by ApridatiGEO, the solver input written by
+' PreparaCalcoloFEM / Scrivi0FEMFEA, FsForm (issue 5) and the surcharge and element slips (issue 6).
+Public Class EditorModelTests
+    Implements IDisposable
+
+    Private ReadOnly Cartella As String = NuovaCartella()
+    Private Const SLAN As String = "__________________________________________________________________________"
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Global.DFEAIn.My.MyProject.Forms.FsForm = Nothing
+        Global.DFEAIn.My.MyProject.Forms.SovraccarichiForm = Nothing
+        Global.DFEAIn.My.MyProject.Forms.AddElemForm = Nothing
+    End Sub
+
+    ' Opens a sample shipped beside the programs as File > Open does once the dialog has picked it.
+    Private Shared Sub Apri(Nome As String)
+        FileAperto = Path.Combine(CartellaProgrammi(), Nome)
+        FileSemplice = Nome
+        ApridatiGEO(FileAperto)
+    End Sub
+
+    ' PreparaCalcoloFEM answers a run-time error with a MsgBox. A timer ticking inside that box's
+    ' modal loop closes it, so the test fails instead of hanging.
+    Private Shared Sub SenzaMessaggi(Azione As Action)
+        Dim Bloccato = False
+        Using Guardia As New Timer With {.Interval = 5000}
+            AddHandler Guardia.Tick, Sub()
+                                         Bloccato = True
+                                         Dim Aperte As New List(Of Form)
+                                         For Each F As Form In Application.OpenForms
+                                             Aperte.Add(F)
+                                         Next
+                                         For Each F In Aperte
+                                             If F.Modal Then F.Close()
+                                         Next
+                                     End Sub
+            Guardia.Start()
+            Azione()
+        End Using
+        Assert.False(Bloccato, "a message box opened")
+    End Sub
+
+    ' The line of 0FEM.FEA that follows the first line equal to Etichetta.
+    Private Shared Function Dopo(Etichetta As String, Optional Passi As Integer = 1) As String
+        Dim Righe = File.ReadAllLines("0FEM.FEA")
+        Return Righe(Array.IndexOf(Righe, Etichetta) + Passi)
+    End Function
+
+    ' The total of the (freedom, load) pairs 0FEM.FEA lists.
+    Private Shared Function SommaCarichi() As Double
+        Dim Righe = File.ReadAllLines("0FEM.FEA")
+        Dim Somma As Double = 0
+        Dim I = Array.IndexOf(Righe, "Freedom_Nr_&_Relevant_Load") + 1
+        Assert.True(I > 0, "no loaded freedoms in 0FEM.FEA")
+        Do While Righe(I) <> SLAN
+            Somma += Val(Righe(I).Trim().Split(" "c).Last())
+            I += 1
+        Loop
+        Return Somma
+    End Function
+
+    ' Loads Q1, Q2 typed in SovraccarichiForm (vertical) on the marked elements.
+    Private Shared Sub Carica(Q1 As String, Q2 As String, ParamArray Elementi() As Integer)
+        For Each E In Elementi
+            ElSegnato(E) = 1
+        Next
+        Dim Sovraccarichi = Global.DFEAIn.My.MyProject.Forms.SovraccarichiForm
+        Sovraccarichi.Show()
+        Sovraccarichi.TextQ1.Text = Q1
+        Sovraccarichi.TextQ2.Text = Q2
+        Sovraccarichi.Accetta.PerformClick()
+    End Sub
+
+    ' One element added through AddElemForm on four new points: bottom side X1..X2 at y 0, top
+    ' side X3..X4 at y 3, every node free.
+    Private Shared Sub UnElemento(X1 As Single, X2 As Single, X3 As Single, X4 As Single)
+        Azzera()
+        AggiungiPunti(1, X1, 0)
+        AggiungiPunti(2, X2, 0)
+        AggiungiPunti(3, X4, 3)
+        AggiungiPunti(4, X3, 3)
+        Pto1Grid = 1 : Pto2Grid = 2 : Pto3Grid = 3 : Pto4Grid = 4
+        Dim Aggiungi = Global.DFEAIn.My.MyProject.Forms.AddElemForm
+        Aggiungi.Show()
+        Aggiungi.BoxTipoSuolo.Text = "1"
+        Aggiungi.ButtonAccetta.PerformClick()
+    End Sub
+
+    ' Writes the solver input as Check mesh does, without the mesh reordering.
+    Private Shared Sub ScriviInput()
+        Scrivi0FEMSteering()
+        Scrivi0FEMFEA()
+    End Sub
+
+    <Fact>
+    Public Sub ApridatiGEO_ReadsDrySlope()
+        Apri("DRY_SLOPE.FEM")
+        Assert.Equal(24, NrElem)
+        Assert.Equal(93, NrPunti)
+        Assert.Equal(1, NrStrati)
+        Assert.Equal(144, NrEquaz)
+        Assert.Equal({19.0F, 30.0F, 10.0F, 30000.0F}, {Gamat(1), Phi(1), Coe(1), EY(1)})
+        Assert.Equal("Yellow", ColElem(1))
+        Assert.Equal({3, 2, 1, 10, 15, 16, 17, 11}, Enumerable.Range(1, 8).Select(Function(J) ELEM(1, J)))
+        Assert.Equal({30.0F, 0.0F}, {XP(93), YP(93)})
+        Assert.Equal({0, 0}, {LIBERTA(93, 1), LIBERTA(93, 2)}) ' base
+        Assert.Equal({0, 1}, {LIBERTA(85, 1), LIBERTA(85, 2)}) ' right side at the toe level
+        Assert.Equal(6, IFos)
+        Assert.Equal(2.0F, FOS(6))
+        Assert.Equal(500, ITS)
+        Assert.Equal("N", Falda)
+        Assert.Equal(0, NrElemCarichi)
+        Assert.Equal("NO", CalcoloPronto)
+    End Sub
+
+    <Fact>
+    Public Sub ApridatiGEO_ReadsGroundwaterSlope()
+        Apri("GW_SLOPE.FEM")
+        Assert.Equal(24, NrElem)
+        Assert.Equal(2, NrStrati)
+        Assert.Equal({0, -1}, {SubmergedSoil(1), SubmergedSoil(2)})
+        Assert.Equal(10.19F, Gama1(2))
+        Assert.Equal(1, TipologiaFalda)
+        Assert.Equal("Y", Falda)
+        Assert.Equal({1, 1, 2, 2}, {MatElem(1), MatElem(2), MatElem(3), MatElem(4)})
+        Assert.Equal(2, NrElemCarichi)
+        Assert.Equal({-10.0F, -10.0F}, {Sovracc1V(5), Sovracc2V(5)})
+    End Sub
+
+    <Fact>
+    Public Sub PreparaCalcoloFEM_WritesSolverInput()
+        Apri("GW_SLOPE.FEM")
+        SenzaMessaggi(AddressOf PreparaCalcoloFEM)
+        Assert.True(FEAInput.RunFEAToolStripMenuItem.Enabled)
+        Assert.True(File.Exists("0FEMSteering"))
+        Assert.Equal(FileAperto, Riga("1FEMBond", 4))
+        Dim L = File.ReadAllLines("0FEM.FEA")
+        Assert.StartsWith("_FEA_Slope_2013", L(0))
+        Assert.Equal({" .0001", " 144", "Y", " 1", " 2"}, {L(4), L(7), L(9), L(23), L(27)})
+        ' Strata: 9 lines each from line 30.
+        Assert.Equal({" 20", " 10.19", " 32", " 0", " 15", " .3", " 40000", "Brown"}, L.Skip(29 + 9 + 1).Take(8))
+        Dim I = 29 + 2 * 9 + 1
+        Assert.Equal({"ELEMENTS_CHARACTERIZATION", " 24"}, {L(I), L(I + 2)})
+        For E = 0 To 23
+            Dim Nodi = L.Skip(I + 5 + E * 11 + 1).Take(8).Select(Function(S) CInt(Val(S)))
+            Assert.All(Nodi, Sub(N) Assert.InRange(N, 1, 93))
+            Assert.Equal(SLAN, L(I + 5 + E * 11 + 10))
+        Next
+        I += 5 + 24 * 11 + 1
+        Assert.Equal({"NODES_DEFINITION_Only_Positive_Co_Ordinates", " 93"}, {L(I), L(I + 2)})
+        I += 5 + 93 * 6 + 1
+        Assert.Equal({"SET_OF_SAFETY_FACTORS_&_FEM_ITERATION_PARAMETERS", " 6", " 1", " 1"}, {L(I), L(I + 2), L(I + 4), L(I + 5)})
+        Assert.Equal({" 2", " 500"}, {Dopo("Safety_Factor_For_First_No_Convergence"), Dopo("Limit_Nr_Of_Iteration_For_Convergence")})
+        Assert.Equal(" 2", Dopo("Nr_Of_Elements_With_External_Surcharge"))
+        ' 10 kPa down on the 10 m crest.
+        Assert.Equal(-100.0, SommaCarichi(), 3)
+        Assert.Equal({"NO_Seismic_Actions", SLAN, "DATA_END", SLAN}, L.Skip(L.Length - 4))
+    End Sub
+
+    <Fact>
+    Public Sub FsForm_AcceptSetsFactorsWritten()
+        Apri("DRY_SLOPE.FEM")
+        Dim Fs = Global.DFEAIn.My.MyProject.Forms.FsForm
+        Fs.Show()
+        Assert.Equal({"1", "1.2", "1.4", "1.6", "1.8", "2", ""}, Fs.FsTextBox.Lines)
+        Assert.Equal("500", Fs.ItsTextBox.Text)
+        Fs.FsTextBox.Text = "1.1" & vbCrLf & vbCrLf & "1.3" & vbCrLf & "1.5"
+        Fs.ItsTextBox.Text = "300"
+        Fs.AccettaButton.PerformClick()
+        Assert.True(Fs.IsDisposed)
+        Assert.Equal(3, IFos)
+        Scrivi0FEMFEA()
+        Assert.Equal(" 3", Dopo("Nr_Of_Safety_Factors"))
+        Assert.Equal({" 1.1", " 1.3", " 1.5"}, {Dopo("SF_Nr_&_SF", 2), Dopo("SF_Nr_&_SF", 5), Dopo("SF_Nr_&_SF", 8)})
+        Assert.Equal(" 1.5", Dopo("Safety_Factor_For_First_No_Convergence"))
+        Assert.Equal(" 300", Dopo("Limit_Nr_Of_Iteration_For_Convergence"))
+    End Sub
+
+    ' Issue 6.1: loads typed on a model read without any reach 0FEM.FEA.
+    <Fact>
+    Public Sub SurchargeTypedOnUnloadedModelReachesSolverInput()
+        Apri("DRY_SLOPE.FEM")
+        Carica("-10", "-10", 1, 5)
+        ScriviInput()
+        Assert.Equal(" 2", Dopo("Nr_Of_Elements_With_External_Surcharge"))
+        Assert.Equal(-100.0, SommaCarichi(), 3)
+    End Sub
+
+    ' Issue 6.2: a downward load acts on the top side (4 m here, bottom 6 m).
+    <Fact>
+    Public Sub VerticalSurchargeUsesLengthOfLoadedSide()
+        UnElemento(0, 6, 1, 5)
+        Carica("-10", "-10", 1)
+        ScriviInput()
+        Assert.Equal(-40.0, SommaCarichi(), 3)
+    End Sub
+
+    ' Issue 6.3: ends -20 and -10 on 4 m give -60.
+    <Fact>
+    Public Sub NegativeVaryingSurchargeKeepsTriangularPart()
+        UnElemento(0, 4, 0, 4)
+        Carica("-20", "-10", 1)
+        ScriviInput()
+        Assert.Equal(-60.0, SommaCarichi(), 3)
+    End Sub
+
+    ' Issue 6.4: one accepted element is one element, with its eight nodes.
+    <Fact>
+    Public Sub AddElemFormAddsOneElement()
+        UnElemento(0, 4, 0, 4)
+        Assert.Equal(1, NrElem)
+        Assert.Equal(8, NrPunti)
+        ScriviInput()
+        Assert.Equal(" 1", Dopo("Nr_Of_Elements"))
+        Dim Nodi = File.ReadAllLines("0FEM.FEA").SkipWhile(Function(S) S <> "Elem_Pt01_Pt02_Pt03_Pt04_Pt05_Pt06_Pt07_Pt08__Soil").Skip(2).Take(8)
+        Assert.Equal(Enumerable.Range(1, 8), Nodi.Select(Function(S) CInt(Val(S))).OrderBy(Function(N) N))
+    End Sub
+
+End Class
