@@ -246,7 +246,7 @@ UsciFuori3:
     End Sub
     Public Sub OldCercaElemento(ByRef Elemento, ByVal XP0, ByVal YP0)
         Dim A As Single, sy As Single, sx As Single
-        Dim Q As Single, Mx As Single, My As Single
+        Dim Q As Single, Mx As Single, Myy As Single
         Dim q1 As Single, q2 As Single
         Dim El As Integer
 
@@ -263,8 +263,8 @@ UsciFuori3:
             Else
                 Q = sy - A * sx
                 Mx = (-1) / A
-                My = YP0 - Mx * XP0
-                q2 = (My - Q) / (A - Mx)
+                Myy = YP0 - Mx * XP0
+                q2 = (Myy - Q) / (A - Mx)
                 If XP0 < q2 Then GoTo UsciFuori1
             End If
             'RIGA QSX E CENTRO
@@ -279,8 +279,8 @@ UsciFuori3:
             Else
                 Q = sy - A * sx
                 Mx = (-1) / A
-                My = YP0 - Mx * XP0
-                q2 = (My - Q) / (A - Mx)
+                Myy = YP0 - Mx * XP0
+                q2 = (Myy - Q) / (A - Mx)
                 q1 = A * sx + Q
                 If YP0 > q1 Then GoTo UsciFuori2
             End If
@@ -296,8 +296,8 @@ UsciFuori3:
             Else
                 Q = sy - A * sx
                 Mx = (-1) / A
-                My = YP0 - Mx * XP0
-                q2 = (My - Q) / (A - Mx)
+                Myy = YP0 - Mx * XP0
+                q2 = (Myy - Q) / (A - Mx)
                 If XP0 > q2 Then GoTo UsciFuori3
             End If
             'RIGA CENTRO E QDX
@@ -312,8 +312,8 @@ UsciFuori3:
             End If
             Q = sy - A * sx
             Mx = (-1) / A
-            My = YP0 - Mx * XP0
-            q2 = (My - Q) / (A - Mx)
+            Myy = YP0 - Mx * XP0
+            q2 = (Myy - Q) / (A - Mx)
             q1 = A * sx + Q
             If YP0 < q1 Then GoTo UsciFuori4
             Elemento = El

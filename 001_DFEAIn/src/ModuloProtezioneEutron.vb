@@ -13,7 +13,7 @@ Module ModuloProtezioneEutron
 	Public Sub Proteggi()
 		Dim nFile As Integer
 		Dim Giornoprotez As Integer
-		Giornoprotez = Day(Today)
+		Giornoprotez = DateAndTime.Day(Today)
 
 		' Protezia starts as "NO", so a missing or short file jumps to the exit and leaves the
 		' check failed.
