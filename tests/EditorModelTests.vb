@@ -84,9 +84,12 @@ Public Class EditorModelTests
         AggiungiPunti(2, X2, 0)
         AggiungiPunti(3, X4, 3)
         AggiungiPunti(4, X3, 3)
-        Pto1Grid = 1 : Pto2Grid = 2 : Pto3Grid = 3 : Pto4Grid = 4
         Dim Aggiungi = Global.DFEAIn.My.MyProject.Forms.AddElemForm
         Aggiungi.Show()
+        ' What the overlay's four picks leave (PianoVirtualeZoom.vb:406-428).
+        Nr4Pti = 4
+        Pto1Grid = 1 : Pto2Grid = 2 : Pto3Grid = 3 : Pto4Grid = 4
+        Aggiungi.ButtonAccetta.Enabled = True
         Aggiungi.BoxTipoSuolo.Text = "1"
         Aggiungi.ButtonAccetta.PerformClick()
     End Sub
@@ -136,7 +139,7 @@ Public Class EditorModelTests
     Public Sub PreparaCalcoloFEM_WritesSolverInput()
         Apri("GW_SLOPE.FEM")
         SenzaMessaggi(AddressOf PreparaCalcoloFEM)
-        Assert.True(FEAInput.RunFEAToolStripMenuItem.Enabled)
+        Assert.True(Global.DFEAIn.My.MyProject.Forms.FEAInput.RunFEAToolStripMenuItem.Enabled)
         Assert.True(File.Exists("0FEMSteering"))
         Assert.Equal(FileAperto, Riga("1FEMBond", 4))
         Dim L = File.ReadAllLines("0FEM.FEA")
