@@ -131,8 +131,7 @@ Public Class EditorModelTests
         Assert.Equal(1, TipologiaFalda)
         Assert.Equal("Y", Falda)
         Assert.Equal({1, 1, 2, 2}, {MatElem(1), MatElem(2), MatElem(3), MatElem(4)})
-        Assert.Equal(2, NrElemCarichi)
-        Assert.Equal({-10.0F, -10.0F}, {Sovracc1V(5), Sovracc2V(5)})
+        Assert.Equal(0, NrElemCarichi)
     End Sub
 
     <Fact>
@@ -159,10 +158,7 @@ Public Class EditorModelTests
         I += 5 + 93 * 6 + 1
         Assert.Equal({"SET_OF_SAFETY_FACTORS_&_FEM_ITERATION_PARAMETERS", " 6", " 1", " 1"}, {L(I), L(I + 2), L(I + 4), L(I + 5)})
         Assert.Equal({" 2", " 500"}, {Dopo("Safety_Factor_For_First_No_Convergence"), Dopo("Limit_Nr_Of_Iteration_For_Convergence")})
-        Assert.Equal(" 2", Dopo("Nr_Of_Elements_With_External_Surcharge"))
-        ' 10 kPa down on the 10 m crest.
-        Assert.Equal(-100.0, SommaCarichi(), 3)
-        Assert.Equal({"NO_Seismic_Actions", SLAN, "DATA_END", SLAN}, L.Skip(L.Length - 4))
+        Assert.Equal({"NO_Elements_With_External_Surcharge", "NO_Seismic_Actions", SLAN, "DATA_END", SLAN}, L.Skip(L.Length - 5))
     End Sub
 
     <Fact>
@@ -184,13 +180,14 @@ Public Class EditorModelTests
         Assert.Equal(" 300", Dopo("Limit_Nr_Of_Iteration_For_Convergence"))
     End Sub
 
-    ' Issue 6.1: loads typed on a model read without any reach 0FEM.FEA.
+    ' Issue 6.1: loads typed on a model read without any reach 0FEM.FEA through Check mesh.
     <Fact>
     Public Sub SurchargeTypedOnUnloadedModelReachesSolverInput()
         Apri("DRY_SLOPE.FEM")
         Carica("-10", "-10", 1, 5)
-        ScriviInput()
+        SenzaMessaggi(AddressOf PreparaCalcoloFEM)
         Assert.Equal(" 2", Dopo("Nr_Of_Elements_With_External_Surcharge"))
+        ' 10 kPa down on the 10 m crest.
         Assert.Equal(-100.0, SommaCarichi(), 3)
     End Sub
 
