@@ -308,6 +308,7 @@ Module ModGrafica
             If Sovracc1V(nnn) > max Then max = Sovracc1V(nnn)
             If Sovracc1V(nnn) < min Then min = Sovracc1V(nnn)
         Next
+        If -min > max Then max = -min
 
         Dim myPen As Pen = System.Drawing.Pens.Black
         Dim myBrush As Brush = System.Drawing.Brushes.AntiqueWhite
@@ -320,7 +321,7 @@ Module ModGrafica
             If Sovracc1V(nnn) + Sovracc2V(nnn) = 0 Then
                 Continue For
             End If
-            ' The bar heights are scaled against the largest first load, which gets h pixels. The
+            ' The bar heights are scaled against the largest first load in size, which gets h pixels. The
             ' second load uses the same divisor, so it is not limited to h.
             h1 = CInt(((Sovracc1V(nnn) / max) * h))
             h2 = CInt(((Sovracc2V(nnn) / max) * h))
