@@ -25,7 +25,6 @@ Module ModuloGradienteColori
    Sub DisegnaPtoGrosso(ByVal gr As Graphics, ByVal XPuntoDis As Single, ByVal YPuntoDis As Single, ByVal Dimensione As Single, ByVal Colore As Color)
       Dim pt As Point
       Dim apennellodis As Brush
-      Dim apennelloPen As Pen
       Dim Xdis, Ydis As Single
 
 

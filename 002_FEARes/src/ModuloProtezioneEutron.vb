@@ -17,7 +17,7 @@ Module ModuloProtezioneEutron
       Dim App_Lu As String
       Dim pippo As Integer
 
-      GGmese = Day(Today)
+      GGmese = DateAndTime.Day(Today)
 
       Protezia = "NO"
 
