@@ -72,7 +72,7 @@ Module Modulo1
         ReDim XIn(NrEquaz + 1)
         ReDim YIn(NrEquaz + 1)
         ReDim FYeld(NrPunti + 1)
-        ReDim GauYeld(4 * NrElem + 1)
+        ReDim GauYeld(NrPunti + 1)
 
         For I = 1 To NrPunti
             If Liberta(I, 1) <> 0 Then
@@ -85,7 +85,6 @@ Module Modulo1
                 VarReale = Val(RigaVera)
                 YIn(I) = VarReale
             End If
-            YIn(I) = VarReale
         Next I
         '
         InputStringa = LineInput(KAnal)
@@ -556,7 +555,7 @@ ApriDatiNuovaVersione:
             If ColElem(I) = "Viola" Then ColElem(I) = "Violet"
             If ColElem(I) = "Magenta" Then ColElem(I) = "Magenta"
             If ColElem(I) = "Bianco" Then ColElem(I) = "White"
-            If ColElem(I) = "Grigio" Then ColElem(I) = "Grey"
+            If ColElem(I) = "Grigio" Then ColElem(I) = "Gray"
         Next I
         RigaChiara = LineInput(KAnal)
         RigaVera = LineInput(KAnal)
@@ -1024,7 +1023,7 @@ ApriDatiNuovaVersione:
             If ColElem(I) = "Viola" Then ColElem(I) = "Violet"
             If ColElem(I) = "Magenta" Then ColElem(I) = "Magenta"
             If ColElem(I) = "Bianco" Then ColElem(I) = "White"
-            If ColElem(I) = "Grigio" Then ColElem(I) = "Grey"
+            If ColElem(I) = "Grigio" Then ColElem(I) = "Gray"
             'NEW VERSION 2012
             If VersioneInput = "2012" Then GoTo ProssimoStrato
             'Read parameters at peak
@@ -1555,6 +1554,7 @@ FinecicloQL:
             Dim Idx As Single = IFOS - 1
             If IFOS = 1 Then Idx = 1
             LineaKKK = "     ACTUAL SLOPE SAFETY FACTOR      = " & Str(FOS(Idx))
+            writer.WriteLine(LineaKKK)
             '
             writer.WriteLine(" ")
             writer.WriteLine(GoAhead)

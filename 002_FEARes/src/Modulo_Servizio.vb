@@ -28,7 +28,7 @@ Module Modulo_Servizio
       Lu = LineInput(FileNr)
       Lu = LineInput(FileNr)
       fileaperto = Lu
-      Lu = LineInput(FileNr)
+      Modulo_Servizio.FileAperto = Lu
       Lu = LineInput(FileNr)
       Lu = LineInput(FileNr)
       Lu = LineInput(FileNr)
