@@ -6,8 +6,9 @@ Public Class ChangeInXY
 
     Private Sub ChangeInXY_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Me.Top = Principale.Top + 60
-        Me.Left = Principale.Left + Principale.Width - Me.Width - 20
+        ' Beside the main window, so the drawing and its results panel stay in view.
+        Me.Top = Principale.Top
+        Me.Left = Principale.Left + Principale.Width
 
     End Sub
 

@@ -25,7 +25,12 @@ Public Class PrintForm
         Using Documento As New PrintDocument()
             Documento.DocumentName = DocumentName
             If PrinterSettings IsNot Nothing Then Documento.PrinterSettings = PrinterSettings
-            AddHandler Documento.PrintPage, Sub(s, e) e.Graphics.DrawImage(Immagine, e.MarginBounds.Location)
+            ' One page: the image inside the margins, shrunk to fit if it is larger.
+            AddHandler Documento.PrintPage,
+                Sub(s, e)
+                    Dim Scala = Math.Min(1, Math.Min(e.MarginBounds.Width / Immagine.Width, e.MarginBounds.Height / Immagine.Height))
+                    e.Graphics.DrawImage(Immagine, e.MarginBounds.X, e.MarginBounds.Y, CSng(Immagine.Width * Scala), CSng(Immagine.Height * Scala))
+                End Sub
             Select Case PrintAction
                 Case PrintAction.PrintToPreview
                     Using Anteprima As New PrintPreviewDialog()
