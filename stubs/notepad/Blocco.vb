@@ -12,6 +12,7 @@ Module Blocco
         If Argomenti.Length > 0 Then
             Finestra.Text = Path.GetFileName(Argomenti(0)) & " - Notepad"
             Testo.Lines = File.ReadAllLines(Argomenti(0))
+            Testo.Select(0, 0)
         End If
         Finestra.Controls.Add(Testo)
         Application.Run(Finestra)
