@@ -305,8 +305,8 @@ Module ModGrafica
         Dim min As Single = Single.PositiveInfinity
         'Normalizza le forze
         For nnn As Integer = 1 To NrElem
-            If Sovracc1V(nnn) > max Then max = Sovracc1V(nnn)
-            If Sovracc1V(nnn) < min Then min = Sovracc1V(nnn)
+            If Math.Abs(Sovracc1V(nnn)) > max Then max = Math.Abs(Sovracc1V(nnn))
+            If Math.Abs(Sovracc2V(nnn)) > max Then max = Math.Abs(Sovracc2V(nnn))
         Next
 
         Dim myPen As Pen = System.Drawing.Pens.Black
@@ -320,8 +320,7 @@ Module ModGrafica
             If Sovracc1V(nnn) + Sovracc2V(nnn) = 0 Then
                 Continue For
             End If
-            ' The bar heights are scaled against the largest first load, which gets h pixels. The
-            ' second load uses the same divisor, so it is not limited to h.
+            ' The bar heights are scaled against the largest load in size, which gets h pixels.
             h1 = CInt(((Sovracc1V(nnn) / max) * h))
             h2 = CInt(((Sovracc2V(nnn) / max) * h))
 

@@ -1,0 +1,319 @@
+Imports System.Drawing
+Imports System.Windows.Forms
+Imports DFEAIn
+
+' Jobs I1-I14 of the input editor, through FEAInput's default instance and the forms it opens.
+Public Class EditorTests
+    Implements IDisposable
+
+    Private ReadOnly Cartella As String = NuovaCartella()
+    Private Finestra As FEAInput
+
+    Private ReadOnly Property Forme As Global.DFEAIn.My.MyProject.MyForms
+        Get
+            Return Global.DFEAIn.My.MyProject.Forms
+        End Get
+    End Property
+
+    Private Sub Avvia()
+        Finestra = Global.DFEAIn.My.MyProject.Forms.FEAInput
+        Finestra.Show()
+        Application.DoEvents()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each Aperta In Application.OpenForms.Cast(Of Form)().ToList()
+            Aperta.Dispose()
+        Next
+        Global.DFEAIn.My.MyProject.Forms.FEAInput = Nothing
+    End Sub
+
+    ' A sample opened as File > Open does once the dialog has given its name.
+    Private Sub ApriCampione(Nome As String)
+        File.Copy(Path.Combine(CartellaProgrammi(), Nome), Nome)
+        FileAperto = Path.Combine(Cartella, Nome)
+        FileSemplice = Nome
+        ApridatiGEO(FileAperto)
+        ZoomTutto()
+        Finestra.Refresh()
+    End Sub
+
+    ' Pixels of the client area that are neither white nor the menu bar.
+    Private Function PixelDisegnati() As Integer
+        Using Immagine As New Bitmap(Finestra.Width, Finestra.Height)
+            Finestra.DrawToBitmap(Immagine, New Rectangle(0, 0, Finestra.Width, Finestra.Height))
+            For X = 0 To Immagine.Width - 1 Step 4
+                For Y = 60 To Immagine.Height - 1 Step 4
+                    If Immagine.GetPixel(X, Y).ToArgb() <> Color.White.ToArgb() Then PixelDisegnati += 1
+                Next
+            Next
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub I1_StartPicksUpBondAndShowsMenus()
+        File.WriteAllLines("1FEMBond", Enumerable.Range(1, 29).Select(Function(N) If(N = 4, "Nullo", If(N = 16, "NASCONDI", If(N = 22, "SATURAZIONE", "-")))))
+        Avvia()
+        Assert.Equal({"File", "Settings", "Edit", "Action"}, Finestra.MenuStrip1.Items.Cast(Of ToolStripItem)().Select(Function(M) M.Text).ToArray())
+        Assert.Equal("NASCONDI", OpzCalc)
+        Assert.Equal(9.81F, GamaW)
+        Assert.Equal(1.0F, FattMagnify)
+        Assert.Equal(Finestra.Width, LarghezzaForm)
+        Assert.False(Finestra.RunFEAToolStripMenuItem.Enabled)
+        SalvaFileLegame()
+        Assert.Equal("SATURAZIONE", Riga("1FEMBond", 22))
+    End Sub
+
+    <Fact>
+    Public Sub I2_OpenShowsTheSample()
+        File.Copy(Path.Combine(CartellaProgrammi(), "GW_SLOPE.FEM"), "GW_SLOPE.FEM")
+        Avvia()
+        Dim Empty = PixelDisegnati()
+        ' The open dialog gets the name typed and its Open button pressed once it shows; one still
+        ' open a few ticks later is closed, so the test fails instead of hanging.
+        Dim Orologio As New Timer With {.Interval = 500}
+        Dim Giri = 0
+        AddHandler Orologio.Tick, Sub()
+                                      For Each Dialogo In Application.OpenForms.Cast(Of Form)().Where(Function(F) F.Modal).ToList()
+                                          Giri += 1
+                                          If Giri > 4 Then Dialogo.Close() : Continue For
+                                          Dim Controlli = TuttiControlli(Dialogo)
+                                          Controlli.OfType(Of ComboBox)().First(Function(C) C.GetType() Is GetType(ComboBox) AndAlso C.DropDownStyle <> ComboBoxStyle.DropDownList).Text = "GW_SLOPE.FEM"
+                                          Controlli.OfType(Of Button)().First(Function(B) B.Text = "Open").PerformClick()
+                                      Next
+                                  End Sub
+        Orologio.Start()
+        Finestra.OpenToolStripMenuItem.PerformClick()
+        Orologio.Dispose()
+        Assert.Equal(2, NrStrati)
+        Assert.True(NrElem >= 16)
+        Assert.EndsWith("GW_SLOPE.FEM", Finestra.Text)
+        Assert.True(PixelDisegnati() > Empty + 100)
+    End Sub
+
+    Private Function TuttiControlli(Padre As Control) As List(Of Control)
+        Dim Lista As New List(Of Control)
+        For Each C As Control In Padre.Controls
+            Lista.Add(C)
+            Lista.AddRange(TuttiControlli(C))
+        Next
+        Return Lista
+    End Function
+
+    <Fact>
+    Public Sub I2_DemoRefusesOtherNames()
+        Avvia()
+        File.Copy(Path.Combine(CartellaProgrammi(), "DRY_SLOPE.FEM"), "OTHER.FEM")
+        FileAperto = Path.Combine(Cartella, "OTHER.FEM")
+        FileSemplice = "OTHER.FEM"
+        ApridatiGEO(FileAperto)
+        Assert.Equal(0, NrElem)
+    End Sub
+
+    <Fact>
+    Public Sub I3_SaveWritesNothing()
+        Avvia()
+        ApriCampione("DRY_SLOPE.FEM")
+        Dim Prima = Directory.GetFiles(Cartella).Length
+        Dim Data = File.GetLastWriteTimeUtc("DRY_SLOPE.FEM")
+        Finestra.SaveToolStripMenuItem.PerformClick()
+        Assert.Equal(Prima, Directory.GetFiles(Cartella).Length)
+        Assert.Equal(Data, File.GetLastWriteTimeUtc("DRY_SLOPE.FEM"))
+    End Sub
+
+    <Fact>
+    Public Sub I4_NewClearsAfterSicuroAndOpensAdd()
+        Avvia()
+        ApriCampione("DRY_SLOPE.FEM")
+        Finestra.NewToolStripMenuItem.PerformClick()
+        Assert.Equal("CANCELLATUTTO", LavoroMouse)
+        Assert.True(Forme.SicuroForm.Visible)
+        Assert.True(NrElem > 0)
+        Forme.SicuroForm.YESButton.PerformClick()
+        Assert.Equal(0, NrElem)
+        Assert.Equal(0, NrPunti)
+        Assert.True(Forme.AddForm.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub I5_AddHubOpensEveryTool()
+        Avvia()
+        ApriCampione("DRY_SLOPE.FEM")
+        Finestra.AddToolStripMenuItem.PerformClick()
+        Assert.False(Finestra.Enabled)
+        Assert.True(Forme.AddForm.Visible)
+        Dim Strumenti As New List(Of KeyValuePair(Of Button, Func(Of Form))) From {
+            New KeyValuePair(Of Button, Func(Of Form))(Forme.AddForm.ElementButton, Function() Forme.AddElemForm),
+            New KeyValuePair(Of Button, Func(Of Form))(Forme.AddForm.GridButton, Function() Forme.AddGridForm),
+            New KeyValuePair(Of Button, Func(Of Form))(Forme.AddForm.SoilButton, Function() Forme.Schede8),
+            New KeyValuePair(Of Button, Func(Of Form))(Forme.AddForm.GWButton, Function() Forme.GeoFalda),
+            New KeyValuePair(Of Button, Func(Of Form))(Forme.AddForm.EaQButton, Function() Forme.EaQuakeForm),
+            New KeyValuePair(Of Button, Func(Of Form))(Forme.AddForm.FSButton, Function() Forme.FsForm),
+            New KeyValuePair(Of Button, Func(Of Form))(Forme.AddForm.SurchargeButton, Function() Forme.SovraccarichiForm),
+            New KeyValuePair(Of Button, Func(Of Form))(Forme.AddForm.RestrainButton, Function() Forme.VincoliForm),
+            New KeyValuePair(Of Button, Func(Of Form))(Forme.AddForm.ForcesButton, Function() Forme.ForzeForm),
+            New KeyValuePair(Of Button, Func(Of Form))(Forme.AddForm.PointButton, Function() Forme.AddPointForm),
+            New KeyValuePair(Of Button, Func(Of Form))(Forme.AddForm.EditPoint, Function() Forme.PianoVirtualeZoom),
+            New KeyValuePair(Of Button, Func(Of Form))(Forme.AddForm.ButtonDividi, Function() Forme.FormMoreRowCols),
+            New KeyValuePair(Of Button, Func(Of Form))(Forme.AddForm.BuildTriangleButton, Function() Forme.Elem2Triangoli)}
+        For Each Strumento In Strumenti
+            Forme.AddForm.Visible = True
+            Strumento.Key.PerformClick()
+            Assert.True(Strumento.Value.Invoke().Visible, Strumento.Key.Name)
+        Next
+        Assert.True(Finestra.Enabled)
+        ' Overlap marks two points on the overlay; they are merged into one.
+        Forme.AddForm.Visible = True
+        Forme.AddForm.OverlapButton.PerformClick()
+        Assert.Equal("SOVRAPPONIPUNTI", ZOOMS)
+        Assert.True(Forme.PianoVirtualeZoom.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub I6_ChangeElementsSoil()
+        Avvia()
+        ApriCampione("GW_SLOPE.FEM")
+        Finestra.ChangeElementsToolStripMenuItem.PerformClick()
+        Assert.True(Forme.PianoVirtualeZoom.Visible)
+        Assert.Equal("ELEMENTI", ZOOMS)
+        Assert.Equal("SelElem", ModoMouse)
+        ' As a double-click on element 1 leaves it.
+        ElementoSegnato = 1
+        Forme.ChangeElemForm.Visible = True
+        Forme.ChangeElemForm.TextSoil.Text = "2"
+        Forme.ChangeElemForm.ButtonChange.PerformClick()
+        Assert.Equal(2, MatElem(1))
+    End Sub
+
+    <Fact>
+    Public Sub I7_DeleteElementsThroughSicuro()
+        Avvia()
+        ApriCampione("DRY_SLOPE.FEM")
+        Dim Elementi = NrElem
+        Finestra.DeleteToolStripMenuItem.PerformClick()
+        Assert.True(Forme.PianoVirtualeZoom.Visible)
+        Assert.Equal("CANCELLA", LavoroMouse)
+        ' As a box around the last element leaves it.
+        ElSegnato(NrElem) = -1
+        Forme.SicuroForm.Visible = True
+        Forme.SicuroForm.YESButton.PerformClick()
+        Assert.Equal(Elementi - 1, NrElem)
+    End Sub
+
+    <Fact>
+    Public Sub I8_UndoRecallsTheSnapshot()
+        Avvia()
+        ApriCampione("DRY_SLOPE.FEM")
+        Dim X = XP(1)
+        PuntoEvidente = 1
+        Forme.ChangeXY.Visible = True
+        Forme.ChangeXY.XText.Text = Str(X - 5)
+        Forme.ChangeXY.Change.PerformClick()
+        Assert.Equal(X - 5, XP(1))
+        Finestra.UndoToolStripMenuItem.PerformClick()
+        Assert.Equal(X, XP(1))
+        Assert.Equal(0, NumeroSalva)
+    End Sub
+
+    <Fact>
+    Public Sub I9_SingleTriangle()
+        Avvia()
+        ApriCampione("DRY_SLOPE.FEM")
+        Finestra.TriangoloToolStripMenuItem.PerformClick()
+        Assert.True(Forme.ElemTriangoloForm.Visible)
+        Assert.True(Forme.PianoVirtualeZoom.Visible)
+        Assert.Equal(1, TipoTriangolo)
+        Forme.ElemTriangoloForm.SelezionaButton.PerformClick()
+        Assert.Equal("TRIANGOLO", LavoroMouse)
+        ' The three corners of element 1 as the overlay's double-clicks leave them.
+        Pto1Grid = ELEM(1, 1) : Pto2Grid = ELEM(1, 3) : Pto3Grid = ELEM(1, 5)
+        Forme.ElemTriangoloForm.ButtonChange.PerformClick()
+        ' Corner 3 goes onto the side 1-5: the element becomes a triangle.
+        Assert.Equal((XP(ELEM(1, 1)) + XP(ELEM(1, 5))) / 2, XP(ELEM(1, 3)), 3)
+        Assert.Equal((YP(ELEM(1, 1)) + YP(ELEM(1, 5))) / 2, YP(ELEM(1, 3)), 3)
+    End Sub
+
+    <Fact>
+    Public Sub I10_VisualizeSetsWhatPaintDraws()
+        Avvia()
+        ApriCampione("DRY_SLOPE.FEM")
+        Dim Suoli = PixelDisegnati()
+        Finestra.VisualizeToolStripMenuItem.PerformClick()
+        Assert.True(Forme.VisualizzaForm.Visible)
+        Forme.VisualizzaForm.SuoliCheck.Checked = False
+        Forme.VisualizzaForm.VincoliCheck.Checked = True
+        Forme.VisualizzaForm.ElementiCheck.Checked = True
+        Forme.VisualizzaForm.NodiNRChech.Checked = True
+        Forme.VisualizzaForm.Close.PerformClick()
+        Assert.Equal("NO", VisSuoli)
+        Assert.Equal("SI", VisVincoli)
+        Assert.Equal("SI", VisNumElementi)
+        Assert.Equal("SI", VisNumNodi)
+        Assert.True(PixelDisegnati() < Suoli)
+    End Sub
+
+    <Fact>
+    Public Sub I11_ToleranceAndCounts()
+        Avvia()
+        ApriCampione("DRY_SLOPE.FEM")
+        Finestra.ToleranceToolStripMenuItem.PerformClick()
+        Assert.True(Forme.FormTolleranze.Visible)
+        Forme.FormTolleranze.TolTextBox.Text = "0.002"
+        Forme.FormTolleranze.AccettaButton.PerformClick()
+        Assert.Equal(0.002F, TOL)
+        Finestra.ControlloToolStripMenuItem.PerformClick()
+        Assert.Equal("Number of Elements = " & Str(NrElem), Forme.ControlloGeneraleForm.LabelNrElem.Text)
+    End Sub
+
+    <Fact>
+    Public Sub I12_Zooms()
+        Avvia()
+        ApriCampione("DRY_SLOPE.FEM")
+        Dim Scala = FattScalaDis
+        Finestra.ZoomInToolStripMenuItem.PerformClick()
+        Assert.Equal(Scala * 2, FattScalaDis)
+        Finestra.ZoomOutToolStripMenuItem.PerformClick()
+        Finestra.ZoomOutToolStripMenuItem.PerformClick()
+        Assert.Equal(Scala / 2, FattScalaDis)
+        Finestra.ZoomAllToolStripMenuItem.PerformClick()
+        Assert.Equal(Scala, FattScalaDis)
+        Finestra.ZoomWindowToolStripMenuItem.PerformClick()
+        Assert.Equal("ZOOMFINESTRA", LavoroMouse)
+        Dim Piano = Forme.PianoVirtualeZoom
+        Assert.True(Piano.Visible)
+        ' Two clicks on the overlay give a window a quarter of the form wide and high.
+        Dim Clic = GetType(PianoVirtualeZoom).GetMethod("PianoVirtualeZoom_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For Each Angolo In {New Point(Piano.Left + Piano.Width \ 4, Piano.Top + Piano.Height \ 4), New Point(Piano.Left + Piano.Width \ 2, Piano.Top + Piano.Height \ 2)}
+            Cursor.Position = Angolo
+            Application.DoEvents()
+            Clic.Invoke(Piano, {Piano, EventArgs.Empty})
+        Next
+        Assert.True(FattScalaDis > Scala * 3)
+        Assert.True(Piano.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub I13_CheckMeshWritesTheFiles()
+        Avvia()
+        ApriCampione("DRY_SLOPE.FEM")
+        Finestra.CheckMeshToolStripMenuItem.PerformClick()
+        Assert.Equal("CHCKSLOPE", LavoroMouse)
+        Assert.True(Finestra.RunFEAToolStripMenuItem.Enabled)
+        Assert.Equal(29, File.ReadAllLines("1FEMBond").Length)
+        Assert.Equal("File_Steering", Riga("0FEMSteering", 1))
+        Assert.Equal(2 * NrElem + 3, File.ReadAllLines("0FEMSteering").Length)
+        Dim Righe = File.ReadAllLines("0FEM.FEA")
+        Assert.Contains("DATA_END", Righe)
+    End Sub
+
+    <Fact>
+    Public Sub I14_RunStartsTheSolver()
+        ProgrammaFinto(Cartella, "DSlopeCppSolver.exe")
+        Avvia()
+        ApriCampione("DRY_SLOPE.FEM")
+        Finestra.CheckMeshToolStripMenuItem.PerformClick()
+        Finestra.RunFEAToolStripMenuItem.PerformClick()
+        Assert.True(Avviato("DSlopeCppSolver.exe"))
+    End Sub
+
+End Class
