@@ -38,7 +38,7 @@ Public Class EditorTests
         Finestra.Refresh()
     End Sub
 
-    ' Pixels of the client area that are neither white nor the menu bar.
+    ' Every fourth pixel below the menu bar that is not white.
     Private Function PixelDisegnati() As Integer
         Using Immagine As New Bitmap(Finestra.Width, Finestra.Height)
             Finestra.DrawToBitmap(Immagine, New Rectangle(0, 0, Finestra.Width, Finestra.Height))
@@ -116,7 +116,9 @@ Public Class EditorTests
         ApriCampione("DRY_SLOPE.FEM")
         Dim Prima = Directory.GetFiles(Cartella).Length
         Dim Data = File.GetLastWriteTimeUtc("DRY_SLOPE.FEM")
+        Azione = ""
         Finestra.SaveToolStripMenuItem.PerformClick()
+        Assert.Equal("OUTPUT", Azione)
         Assert.Equal(Prima, Directory.GetFiles(Cartella).Length)
         Assert.Equal(Data, File.GetLastWriteTimeUtc("DRY_SLOPE.FEM"))
     End Sub
@@ -167,6 +169,34 @@ Public Class EditorTests
         Forme.AddForm.OverlapButton.PerformClick()
         Assert.Equal("SOVRAPPONIPUNTI", ZOOMS)
         Assert.True(Forme.PianoVirtualeZoom.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub I5_MeshFromFourNewPoints()
+        Avvia()
+        Finestra.AddToolStripMenuItem.PerformClick()
+        Forme.AddForm.PointButton.PerformClick()
+        For Each Punto In {"0 0", "20 0", "20 10", "0 10"}
+            Forme.AddPointForm.XBox.Text = Punto.Split(" "c)(0)
+            Forme.AddPointForm.YBox.Text = Punto.Split(" "c)(1)
+            Forme.AddPointForm.AddButton.PerformClick()
+        Next
+        Assert.Equal(4, NrPunti)
+        Forme.AddForm.Visible = True
+        Forme.AddForm.GridButton.PerformClick()
+        Forme.AddGridForm.ButtonContinua.PerformClick()
+        Assert.True(Forme.PianoVirtualeZoom.Visible)
+        ' The four corners as the overlay's double-clicks leave them.
+        Pto1Grid = 1 : Pto2Grid = 2 : Pto3Grid = 3 : Pto4Grid = 4 : Nr4Pti = 4
+        Forme.AddGridForm.Visible = True
+        Forme.AddGridForm.BoxNrRighe.Text = "2"
+        Forme.AddGridForm.BoxNrColonne.Text = "3"
+        Forme.AddGridForm.BoxTipoSuolo.Text = "1"
+        Forme.AddGridForm.ButtonAccetta.Enabled = True
+        Forme.AddGridForm.ButtonAccetta.PerformClick()
+        Assert.Equal(6, NrElem)
+        VisNodi = "SI" : VisVincoli = "SI"
+        Assert.True(PixelDisegnati() > 100)
     End Sub
 
     <Fact>

@@ -6,6 +6,9 @@ Public Class FEAInput
         NomeSalva = "0FEMUndo"
         GamaW = 9.81
         Azzera()
+        ' Come dopo ApridatiGEO: suoli e griglia visibili
+        VisSuoli = "SI"
+        VisMesh = "SI"
         ' Il lanciatore scrive 1FEMBond prima di avviare DFeaIn.exe: FileAperto, OpzCalc e OpzOut
         ' tornano fuori invariati in SalvaFileLegame.
         If Dir("1FEMBond") <> "" Then ApriFileLegame()
@@ -25,8 +28,9 @@ Public Class FEAInput
             For k1 = 1 To 8
                 CoordDaSlopeADis(XP(ELEM(El, k1)), YP(ELEM(El, k1)), Vertici(k1 - 1).X, Vertici(k1 - 1).Y)
             Next k1
-            If VisSuoli = "SI" Then
-                Using Pennello As New SolidBrush(Color.FromName(ColElem(MatElem(El))))
+            ' Un suolo senza colore (non ancora definito) resta vuoto
+            If VisSuoli = "SI" And MatElem(El) <= UBound(ColElem) Then
+                Using Pennello As New SolidBrush(Color.FromName(ColElem(MatElem(El)) & ""))
                     e.Graphics.FillPolygon(Pennello, Vertici)
                 End Using
             End If
