@@ -274,11 +274,15 @@ Public Class EditorTests
         Forme.VisualizzaForm.VincoliCheck.Checked = True
         Forme.VisualizzaForm.ElementiCheck.Checked = True
         Forme.VisualizzaForm.NodiNRChech.Checked = True
+        Forme.VisualizzaForm.CarichiCheck.Checked = True
+        ' A downward (negative) load on element 1, as SovraccarichiForm leaves it.
+        Sovracc1V(1) = -10 : Sovracc2V(1) = -20
         Forme.VisualizzaForm.Close.PerformClick()
         Assert.Equal("NO", VisSuoli)
         Assert.Equal("SI", VisVincoli)
         Assert.Equal("SI", VisNumElementi)
         Assert.Equal("SI", VisNumNodi)
+        Assert.Equal("SI", VisCarichi)
         Assert.True(PixelDisegnati() < Suoli)
     End Sub
 
