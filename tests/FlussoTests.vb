@@ -1,0 +1,59 @@
+Imports System.Linq
+Imports System.Windows.Forms
+
+' The programs joined as a user runs them: the launcher's Input, the input editor preparing a
+' sample, the launcher's Run starting the solver stand-in from the output folder, and the results
+' viewer opening what the solver wrote.
+Public Class FlussoTests
+    Implements IDisposable
+
+    Private ReadOnly Cartella As String = NuovaCartella()
+    Private ReadOnly Guardia As New GuardiaDialoghi()
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Guardia.Dispose()
+        For Each Aperta In Application.OpenForms.Cast(Of Form)().ToList()
+            Aperta.Dispose()
+        Next
+        Global.FEASlope.My.MyProject.Forms.FEASlopeDir = Nothing
+        Global.DFEAIn.My.MyProject.Forms.FEAInput = Nothing
+        Global.FEA_Res.My.MyProject.Forms.Principale = Nothing
+    End Sub
+
+    <Fact>
+    Public Sub S1_RunOnAPreparedSampleWritesWhatTheViewerOpens()
+        ProgrammaFinto(Cartella, "DFeaIn.exe")
+        ProgrammaFinto(Cartella, "Fea_Res.exe")
+        Dim Lanciatore = Global.FEASlope.My.MyProject.Forms.FEASlopeDir
+        Lanciatore.Show()
+        Lanciatore.ButtonINPT.PerformClick()
+
+        Dim Editor = Global.DFEAIn.My.MyProject.Forms.FEAInput
+        Editor.Show()
+        File.Copy(Path.Combine(CartellaProgrammi(), "DRY_SLOPE.FEM"), "DRY_SLOPE.FEM")
+        DFEAIn.ModDatidemo.FileAperto = Path.Combine(Cartella, "DRY_SLOPE.FEM")
+        DFEAIn.ModDatidemo.FileSemplice = "DRY_SLOPE.FEM"
+        DFEAIn.ModDatidemo.ApridatiGEO(DFEAIn.ModDatidemo.FileAperto)
+        Editor.CheckMeshToolStripMenuItem.PerformClick()
+
+        Lanciatore.HIDEButton.Checked = True
+        Lanciatore.ButtonRn.PerformClick()
+        For I = 1 To 600
+            If File.Exists("Cont02.txt") Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Threading.Thread.Sleep(500)
+        Lanciatore.ButtonRslts.PerformClick()
+        Assert.True(Avviato("Fea_Res.exe"))
+
+        Dim Risultati = Global.FEA_Res.My.MyProject.Forms.Principale
+        Risultati.Show()
+        Application.DoEvents()
+        Assert.Equal(DFEAIn.ModElem.NrPunti, FEA_Res.Modulo1.NrPunti)
+        Assert.True(FEA_Res.Modulo1.FaseUlt >= 1)
+        Assert.True(FEA_Res.Modulo1.Y0.Skip(1).Take(FEA_Res.Modulo1.NrPunti).Min() < 0)
+        Assert.Equal("DRY_SLOPE.FEM", FEA_Res.Modulo_Servizio.FileSemplice)
+        Assert.Empty(Guardia.Visti)
+    End Sub
+
+End Class
