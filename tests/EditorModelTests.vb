@@ -1,5 +1,6 @@
 Imports System.Collections.Generic
 Imports System.Linq
+Imports System.Drawing
 Imports System.Windows.Forms
 Imports DFEAIn
 
@@ -131,6 +132,7 @@ Public Class EditorModelTests
         Assert.Equal(1, TipologiaFalda)
         Assert.Equal("Y", Falda)
         Assert.Equal({1, 1, 2, 2}, {MatElem(1), MatElem(2), MatElem(3), MatElem(4)})
+        Assert.Equal(Color.Gray, Color.FromName(ColElem(2)))
         Assert.Equal(0, NrElemCarichi)
     End Sub
 
@@ -145,7 +147,7 @@ Public Class EditorModelTests
         Assert.StartsWith("_FEA_Slope_2013", L(0))
         Assert.Equal({" .0001", " 144", "Y", " 1", " 2"}, {L(4), L(7), L(9), L(23), L(27)})
         ' Strata: 9 lines each from line 30.
-        Assert.Equal({" 20", " 10.19", " 32", " 0", " 15", " .3", " 40000", "Brown"}, L.Skip(29 + 9 + 1).Take(8))
+        Assert.Equal({" 20", " 10.19", " 32", " 0", " 15", " .3", " 40000", "Gray"}, L.Skip(29 + 9 + 1).Take(8))
         Dim I = 29 + 2 * 9 + 1
         Assert.Equal({"ELEMENTS_CHARACTERIZATION", " 24"}, {L(I), L(I + 2)})
         For E = 0 To 23

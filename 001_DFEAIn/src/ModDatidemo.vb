@@ -361,7 +361,7 @@ Module ModDatidemo
             If ColElem(i) = "Viola" Then ColElem(i) = "Violet"
             If ColElem(i) = "Magenta" Then ColElem(i) = "Magenta"
             If ColElem(i) = "Bianco" Then ColElem(i) = "White"
-            If ColElem(i) = "Grigio" Then ColElem(i) = "Grey"
+            If ColElem(i) = "Grigio" Then ColElem(i) = "Gray"
 
             'parametri del secondo criterio di rottura
             If Versione <> "2012" Then
