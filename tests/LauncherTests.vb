@@ -82,16 +82,9 @@ Public Class LauncherTests
     ' Yes ends the process, so it runs in a throwaway program of the test's own.
     <Fact>
     Public Sub L5_EndYesSavesEmptyFileApertoAndEnds()
-        Dim Sorgente = "class P { static void Main() { var a = System.Reflection.Assembly.LoadFrom(@""" & Path.Combine(CartellaProgrammi(), "FEASlope.exe") & """);" &
-            " var f = (System.Windows.Forms.Form)System.Activator.CreateInstance(a.GetType(""FEASlope.Veramente""));" &
-            " a.GetType(""FEASlope.Veramente"").GetMethod(""YesButton_Click"", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(f, new object[] { null, System.EventArgs.Empty });" &
-            " System.Environment.Exit(3); } }"
-        Dim Parametri As New CodeDom.Compiler.CompilerParameters With {.GenerateExecutable = True, .OutputAssembly = Path.Combine(Cartella, "Fine.exe")}
-        Parametri.ReferencedAssemblies.AddRange({"System.dll", "System.Windows.Forms.dll"})
-        Assert.Empty(New Microsoft.CSharp.CSharpCodeProvider().CompileAssemblyFromSource(Parametri, Sorgente).Errors)
-        Dim Processo = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("mono", "Fine.exe") With {.UseShellExecute = False})
-        Assert.True(Processo.WaitForExit(30000))
-        Assert.Equal(0, Processo.ExitCode)
+        Assert.Equal(0, EsitoInProcessoFiglio("FEASlope.exe",
+            "var f = (System.Windows.Forms.Form)System.Activator.CreateInstance(a.GetType(""FEASlope.Veramente""));" &
+            " a.GetType(""FEASlope.Veramente"").GetMethod(""YesButton_Click"", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(f, new object[] { null, System.EventArgs.Empty });"))
         Assert.Equal("", Riga("1FEMBond", 4))
     End Sub
 

@@ -23,10 +23,23 @@ Public Module TestSupport
     ' Writes a throwaway exe named Nome into Cartella: when started it writes "<Nome>.started"
     ' in its working directory.
     Public Sub ProgrammaFinto(Cartella As String, Nome As String)
-        Dim Sorgente = "class P { static void Main() { System.IO.File.WriteAllText(""" & Nome & ".started"", ""ok""); } }"
+        Compila(Cartella, Nome, "class P { static void Main() { System.IO.File.WriteAllText(""" & Nome & ".started"", ""ok""); } }")
+    End Sub
+
+    ' Runs Corpo (C#, with the program's assembly loaded as a) in a throwaway child program in the
+    ' working directory, for a job that ends the process; returns its exit code (3 if Corpo returns).
+    Public Function EsitoInProcessoFiglio(Programma As String, Corpo As String) As Integer
+        Compila(Environment.CurrentDirectory, "Fine.exe", "class P { static void Main() { var a = System.Reflection.Assembly.LoadFrom(@""" &
+                Path.Combine(CartellaProgrammi(), Programma) & """); " & Corpo & " System.Environment.Exit(3); } }")
+        Dim Processo = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("mono", "Fine.exe") With {.UseShellExecute = False})
+        Assert.True(Processo.WaitForExit(30000))
+        Return Processo.ExitCode
+    End Function
+
+    Private Sub Compila(Cartella As String, Nome As String, Sorgente As String)
         Dim Parametri As New CompilerParameters With {.GenerateExecutable = True, .OutputAssembly = Path.Combine(Cartella, Nome)}
-        Dim Risultato = New Microsoft.CSharp.CSharpCodeProvider().CompileAssemblyFromSource(Parametri, Sorgente)
-        Assert.Empty(Risultato.Errors)
+        Parametri.ReferencedAssemblies.AddRange({"System.dll", "System.Windows.Forms.dll"})
+        Assert.Empty(New Microsoft.CSharp.CSharpCodeProvider().CompileAssemblyFromSource(Parametri, Sorgente).Errors)
     End Sub
 
     ' Waits for a started program's marker file.
