@@ -25,25 +25,13 @@ Public Class EditorModelTests
         ApridatiGEO(FileAperto)
     End Sub
 
-    ' PreparaCalcoloFEM answers a run-time error with a MsgBox. A timer ticking inside that box's
-    ' modal loop closes it, so the test fails instead of hanging.
+    ' PreparaCalcoloFEM answers a run-time error with a MsgBox: GuardiaDialoghi closes it, so the
+    ' test fails instead of hanging.
     Private Shared Sub SenzaMessaggi(Azione As Action)
-        Dim Bloccato = False
-        Using Guardia As New Timer With {.Interval = 5000}
-            AddHandler Guardia.Tick, Sub()
-                                         Bloccato = True
-                                         Dim Aperte As New List(Of Form)
-                                         For Each F As Form In Application.OpenForms
-                                             Aperte.Add(F)
-                                         Next
-                                         For Each F In Aperte
-                                             If F.Modal Then F.Close()
-                                         Next
-                                     End Sub
-            Guardia.Start()
+        Using Guardia As New GuardiaDialoghi()
             Azione()
+            Assert.Empty(Guardia.Visti)
         End Using
-        Assert.False(Bloccato, "a message box opened")
     End Sub
 
     ' The line of 0FEM.FEA that follows the first line equal to Etichetta.
