@@ -1,9 +1,9 @@
 Imports System.Linq
 Imports System.Windows.Forms
 
-' The programs joined as a user runs them: the launcher's Input, the input editor preparing a
-' sample, the launcher's Run starting the solver stand-in from the output folder, and the results
-' viewer opening what the solver wrote.
+' The programs joined as a user runs them: the launcher's Input, the input editor opening a sample
+' by File > Open and checking its mesh, the launcher's Run starting the solver stand-in from the
+' output folder, and the results viewer opening what the solver wrote.
 Public Class FlussoTests
     Implements IDisposable
 
@@ -31,10 +31,11 @@ Public Class FlussoTests
         Dim Editor = Global.DFEAIn.My.MyProject.Forms.FEAInput
         Editor.Show()
         File.Copy(Path.Combine(CartellaProgrammi(), "DRY_SLOPE.FEM"), "DRY_SLOPE.FEM")
-        DFEAIn.ModDatidemo.FileAperto = Path.Combine(Cartella, "DRY_SLOPE.FEM")
-        DFEAIn.ModDatidemo.FileSemplice = "DRY_SLOPE.FEM"
-        DFEAIn.ModDatidemo.ApridatiGEO(DFEAIn.ModDatidemo.FileAperto)
+        Guardia.FileDaAprire = "DRY_SLOPE.FEM"
+        Editor.OpenToolStripMenuItem.PerformClick()
         Editor.CheckMeshToolStripMenuItem.PerformClick()
+        ' The viewer ends on any other name than the model's, line 4 of 1FEMBond
+        Assert.Equal(Path.Combine(Cartella, "DRY_SLOPE.FEM"), Riga("1FEMBond", 4))
 
         Lanciatore.HIDEButton.Checked = True
         Lanciatore.ButtonRn.PerformClick()

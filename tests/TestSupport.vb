@@ -62,16 +62,25 @@ Public Module TestSupport
 End Module
 
 ' Closes every modal dialog (message box, print dialog, preview) as soon as it shows, noting its type,
-' so that no test waits on one.
+' so that no test waits on one. A file dialog is answered instead with FileDaAprire, when one is set,
+' typed as its file name and opened, as a user would.
 Public Class GuardiaDialoghi
     Implements IDisposable
 
     Public ReadOnly Visti As New List(Of String)
+    Public FileDaAprire As String
     Private ReadOnly Chiusi As New HashSet(Of Form)
     Private WithEvents Orologio As New Timer With {.Interval = 200, .Enabled = True}
 
     Private Sub Orologio_Tick(sender As Object, e As EventArgs) Handles Orologio.Tick
         For Each Dialogo In Application.OpenForms.Cast(Of Form)().Where(Function(F) F.Modal).ToList()
+            Dim Apri = Dialogo.Controls.OfType(Of Button)().FirstOrDefault(Function(B) B.Text = "Open")
+            If FileDaAprire <> "" And Apri IsNot Nothing Then
+                Dialogo.Controls.OfType(Of ComboBox)().First(Function(C) C.DropDownStyle <> ComboBoxStyle.DropDownList).Text = FileDaAprire
+                FileDaAprire = ""
+                Apri.PerformClick()
+                Continue For
+            End If
             If Chiusi.Add(Dialogo) Then Visti.Add(Dialogo.GetType().Name)
             Dialogo.Close()
         Next

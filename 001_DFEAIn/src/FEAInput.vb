@@ -65,7 +65,7 @@ Public Class FEAInput
     '---------------------------FILE--------------------------------------------------------------
     Private Sub OpenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenToolStripMenuItem.Click
         FileAperto = "Nullo"
-        ApridatiGEO(FileAperto)
+        ApridatiGEO("Nullo") ' non FileAperto: la copia ByRef riporterebbe "Nullo" sul file aperto
         AzzeraGraficaAttiva()
         ZoomTutto()
         Refresh()
