@@ -9,6 +9,8 @@ Public Class ChangeInXY
         ' Beside the main window, so the drawing and its results panel stay in view.
         Me.Top = Principale.Top
         Me.Left = Principale.Left + Principale.Width
+        ' A double-click while the panel is open shows the node just picked.
+        AddHandler Principale.DoubleClick, AddressOf ChangeInXY_VisibleChanged
 
     End Sub
 
