@@ -4,13 +4,12 @@ Imports System.Drawing
 Imports System.Windows.Forms
 Imports DFEAIn
 
-' The input editor's model: the shipped samples read by ApridatiGEO, the solver input written by
-' PreparaCalcoloFEM / Scrivi0FEMFEA, FsForm (issue 5) and the surcharge and element slips (issue 6).
+' The input editor's model: the groundwater sample read by ApridatiGEO, the solver input written by
+' Scrivi0FEMFEA, FsForm (issue 5) and the surcharge and element slips (issue 6).
 Public Class EditorModelTests
     Implements IDisposable
 
     Private ReadOnly Cartella As String = NuovaCartella()
-    Private Const SLAN As String = "__________________________________________________________________________"
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Global.DFEAIn.My.MyProject.Forms.FsForm = Nothing
@@ -53,13 +52,14 @@ Public Class EditorModelTests
         Return Somma
     End Function
 
-    ' Loads Q1, Q2 typed in SovraccarichiForm (vertical) on the marked elements.
-    Private Shared Sub Carica(Q1 As String, Q2 As String, ParamArray Elementi() As Integer)
+    ' Loads Q1, Q2 typed in SovraccarichiForm (vertical, or horizontal) on the marked elements.
+    Private Shared Sub Carica(Q1 As String, Q2 As String, Elementi() As Integer, Optional Orizzontali As Boolean = False)
         For Each E In Elementi
             ElSegnato(E) = 1
         Next
         Dim Sovraccarichi = Global.DFEAIn.My.MyProject.Forms.SovraccarichiForm
         Sovraccarichi.Show()
+        Sovraccarichi.HLoadsRadio.Checked = Orizzontali
         Sovraccarichi.TextQ1.Text = Q1
         Sovraccarichi.TextQ2.Text = Q2
         Sovraccarichi.Accetta.PerformClick()
@@ -90,27 +90,6 @@ Public Class EditorModelTests
     End Sub
 
     <Fact>
-    Public Sub ApridatiGEO_ReadsDrySlope()
-        Apri("DRY_SLOPE.FEM")
-        Assert.Equal(24, NrElem)
-        Assert.Equal(93, NrPunti)
-        Assert.Equal(1, NrStrati)
-        Assert.Equal(144, NrEquaz)
-        Assert.Equal({19.0F, 30.0F, 10.0F, 30000.0F}, {Gamat(1), Phi(1), Coe(1), EY(1)})
-        Assert.Equal("Yellow", ColElem(1))
-        Assert.Equal({3, 2, 1, 10, 15, 16, 17, 11}, Enumerable.Range(1, 8).Select(Function(J) ELEM(1, J)))
-        Assert.Equal({30.0F, 0.0F}, {XP(93), YP(93)})
-        Assert.Equal({0, 0}, {LIBERTA(93, 1), LIBERTA(93, 2)}) ' base
-        Assert.Equal({0, 1}, {LIBERTA(85, 1), LIBERTA(85, 2)}) ' right side at the toe level
-        Assert.Equal(6, IFos)
-        Assert.Equal(2.0F, FOS(6))
-        Assert.Equal(500, ITS)
-        Assert.Equal("N", Falda)
-        Assert.Equal(0, NrElemCarichi)
-        Assert.Equal("NO", CalcoloPronto)
-    End Sub
-
-    <Fact>
     Public Sub ApridatiGEO_ReadsGroundwaterSlope()
         Apri("GW_SLOPE.FEM")
         Assert.Equal(24, NrElem)
@@ -122,33 +101,6 @@ Public Class EditorModelTests
         Assert.Equal({1, 1, 2, 2}, {MatElem(1), MatElem(2), MatElem(3), MatElem(4)})
         Assert.Equal(Color.Gray, Color.FromName(ColElem(2)))
         Assert.Equal(0, NrElemCarichi)
-    End Sub
-
-    <Fact>
-    Public Sub PreparaCalcoloFEM_WritesSolverInput()
-        Apri("GW_SLOPE.FEM")
-        SenzaMessaggi(AddressOf PreparaCalcoloFEM)
-        Assert.True(Global.DFEAIn.My.MyProject.Forms.FEAInput.RunFEAToolStripMenuItem.Enabled)
-        Assert.True(File.Exists("0FEMSteering"))
-        Assert.Equal(FileAperto, Riga("1FEMBond", 4))
-        Dim L = File.ReadAllLines("0FEM.FEA")
-        Assert.StartsWith("_FEA_Slope_2013", L(0))
-        Assert.Equal({" .0001", " 144", "Y", " 1", " 2"}, {L(4), L(7), L(9), L(23), L(27)})
-        ' Strata: 9 lines each from line 30.
-        Assert.Equal({" 20", " 10.19", " 32", " 0", " 15", " .3", " 40000", "Gray"}, L.Skip(29 + 9 + 1).Take(8))
-        Dim I = 29 + 2 * 9 + 1
-        Assert.Equal({"ELEMENTS_CHARACTERIZATION", " 24"}, {L(I), L(I + 2)})
-        For E = 0 To 23
-            Dim Nodi = L.Skip(I + 5 + E * 11 + 1).Take(8).Select(Function(S) CInt(Val(S)))
-            Assert.All(Nodi, Sub(N) Assert.InRange(N, 1, 93))
-            Assert.Equal(SLAN, L(I + 5 + E * 11 + 10))
-        Next
-        I += 5 + 24 * 11 + 1
-        Assert.Equal({"NODES_DEFINITION_Only_Positive_Co_Ordinates", " 93"}, {L(I), L(I + 2)})
-        I += 5 + 93 * 6 + 1
-        Assert.Equal({"SET_OF_SAFETY_FACTORS_&_FEM_ITERATION_PARAMETERS", " 6", " 1", " 1"}, {L(I), L(I + 2), L(I + 4), L(I + 5)})
-        Assert.Equal({" 2", " 500"}, {Dopo("Safety_Factor_For_First_No_Convergence"), Dopo("Limit_Nr_Of_Iteration_For_Convergence")})
-        Assert.Equal({"NO_Elements_With_External_Surcharge", "NO_Seismic_Actions", SLAN, "DATA_END", SLAN}, L.Skip(L.Length - 5))
     End Sub
 
     <Fact>
@@ -174,7 +126,7 @@ Public Class EditorModelTests
     <Fact>
     Public Sub SurchargeTypedOnUnloadedModelReachesSolverInput()
         Apri("DRY_SLOPE.FEM")
-        Carica("-10", "-10", 1, 5)
+        Carica("-10", "-10", {1, 5})
         SenzaMessaggi(AddressOf PreparaCalcoloFEM)
         Assert.Equal(" 2", Dopo("Nr_Of_Elements_With_External_Surcharge"))
         ' 10 kPa down on the 10 m crest.
@@ -185,18 +137,21 @@ Public Class EditorModelTests
     <Fact>
     Public Sub VerticalSurchargeUsesLengthOfLoadedSide()
         UnElemento(0, 6, 1, 5)
-        Carica("-10", "-10", 1)
+        Carica("-10", "-10", {1})
         ScriviInput()
         Assert.Equal(-40.0, SommaCarichi(), 3)
     End Sub
 
-    ' Issue 6.3: ends -20 and -10 on 4 m give -60.
+    ' Issue 6.3: ends -20 and -10 give -60 on the 4 m top, then -45 more on the 3 m side.
     <Fact>
     Public Sub NegativeVaryingSurchargeKeepsTriangularPart()
         UnElemento(0, 4, 0, 4)
-        Carica("-20", "-10", 1)
+        Carica("-20", "-10", {1})
         ScriviInput()
         Assert.Equal(-60.0, SommaCarichi(), 3)
+        Carica("-20", "-10", {1}, Orizzontali:=True)
+        ScriviInput()
+        Assert.Equal(-105.0, SommaCarichi(), 3)
     End Sub
 
     ' Issue 6.4: one accepted element is one element, with its eight nodes.

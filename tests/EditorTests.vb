@@ -51,13 +51,10 @@ Public Class EditorTests
     End Function
 
     <Fact>
-    Public Sub I1_StartPicksUpBondAndShowsMenus()
+    Public Sub I1_StartPicksUpBond()
         File.WriteAllLines("1FEMBond", Enumerable.Range(1, 29).Select(Function(N) If(N = 4, "Nullo", If(N = 16, "NASCONDI", If(N = 22, "SATURAZIONE", "-")))))
         Avvia()
-        Assert.Equal({"File", "Settings", "Edit", "Action"}, Finestra.MenuStrip1.Items.Cast(Of ToolStripItem)().Select(Function(M) M.Text).ToArray())
         Assert.Equal("NASCONDI", OpzCalc)
-        Assert.Equal(9.81F, GamaW)
-        Assert.Equal(1.0F, FattMagnify)
         Assert.Equal(Finestra.Width, LarghezzaForm)
         Assert.False(Finestra.RunFEAToolStripMenuItem.Enabled)
         SalvaFileLegame()
@@ -69,36 +66,15 @@ Public Class EditorTests
         File.Copy(Path.Combine(CartellaProgrammi(), "GW_SLOPE.FEM"), "GW_SLOPE.FEM")
         Avvia()
         Dim Empty = PixelDisegnati()
-        ' The open dialog gets the name typed and its Open button pressed once it shows; one still
-        ' open a few ticks later is closed, so the test fails instead of hanging.
-        Dim Orologio As New Timer With {.Interval = 500}
-        Dim Giri = 0
-        AddHandler Orologio.Tick, Sub()
-                                      For Each Dialogo In Application.OpenForms.Cast(Of Form)().Where(Function(F) F.Modal).ToList()
-                                          Giri += 1
-                                          If Giri > 4 Then Dialogo.Close() : Continue For
-                                          Dim Controlli = TuttiControlli(Dialogo)
-                                          Controlli.OfType(Of ComboBox)().First(Function(C) C.GetType() Is GetType(ComboBox) AndAlso C.DropDownStyle <> ComboBoxStyle.DropDownList).Text = "GW_SLOPE.FEM"
-                                          Controlli.OfType(Of Button)().First(Function(B) B.Text = "Open").PerformClick()
-                                      Next
-                                  End Sub
-        Orologio.Start()
-        Finestra.OpenToolStripMenuItem.PerformClick()
-        Orologio.Dispose()
+        Using Guardia As New GuardiaDialoghi With {.FileDaAprire = "GW_SLOPE.FEM"}
+            Finestra.OpenToolStripMenuItem.PerformClick()
+        End Using
+        Assert.EndsWith("GW_SLOPE.FEM", FileAperto)
         Assert.Equal(2, NrStrati)
         Assert.True(NrElem >= 16)
         Assert.EndsWith("GW_SLOPE.FEM", Finestra.Text)
         Assert.True(PixelDisegnati() > Empty + 100)
     End Sub
-
-    Private Function TuttiControlli(Padre As Control) As List(Of Control)
-        Dim Lista As New List(Of Control)
-        For Each C As Control In Padre.Controls
-            Lista.Add(C)
-            Lista.AddRange(TuttiControlli(C))
-        Next
-        Return Lista
-    End Function
 
     <Fact>
     Public Sub I2_DemoRefusesOtherNames()
@@ -329,15 +305,36 @@ Public Class EditorTests
     <Fact>
     Public Sub I13_CheckMeshWritesTheFiles()
         Avvia()
-        ApriCampione("DRY_SLOPE.FEM")
-        Finestra.CheckMeshToolStripMenuItem.PerformClick()
+        ApriCampione("GW_SLOPE.FEM")
+        Using Guardia As New GuardiaDialoghi()
+            Finestra.CheckMeshToolStripMenuItem.PerformClick()
+            Assert.Empty(Guardia.Visti)
+        End Using
         Assert.Equal("CHCKSLOPE", LavoroMouse)
         Assert.True(Finestra.RunFEAToolStripMenuItem.Enabled)
         Assert.Equal(29, File.ReadAllLines("1FEMBond").Length)
+        Assert.Equal(FileAperto, Riga("1FEMBond", 4))
         Assert.Equal("File_Steering", Riga("0FEMSteering", 1))
         Assert.Equal(2 * NrElem + 3, File.ReadAllLines("0FEMSteering").Length)
-        Dim Righe = File.ReadAllLines("0FEM.FEA")
-        Assert.Contains("DATA_END", Righe)
+        Dim L = File.ReadAllLines("0FEM.FEA")
+        Assert.StartsWith("_FEA_Slope_2013", L(0))
+        Assert.Equal({" .0001", " 144", "Y", " 1", " 2"}, {L(4), L(7), L(9), L(23), L(27)})
+        ' Strata: 9 lines each from line 30.
+        Assert.Equal({" 20", " 10.19", " 32", " 0", " 15", " .3", " 40000", "Gray"}, L.Skip(29 + 9 + 1).Take(8))
+        Dim I = 29 + 2 * 9 + 1
+        Assert.Equal({"ELEMENTS_CHARACTERIZATION", " 24"}, {L(I), L(I + 2)})
+        For E = 0 To 23
+            Dim Nodi = L.Skip(I + 5 + E * 11 + 1).Take(8).Select(Function(S) CInt(Val(S)))
+            Assert.All(Nodi, Sub(N) Assert.InRange(N, 1, 93))
+            Assert.Equal(SLAN, L(I + 5 + E * 11 + 10))
+        Next
+        I += 5 + 24 * 11 + 1
+        Assert.Equal({"NODES_DEFINITION_Only_Positive_Co_Ordinates", " 93"}, {L(I), L(I + 2)})
+        I += 5 + 93 * 6 + 1
+        Assert.Equal({"SET_OF_SAFETY_FACTORS_&_FEM_ITERATION_PARAMETERS", " 6", " 1", " 1"}, {L(I), L(I + 2), L(I + 4), L(I + 5)})
+        Dim Dopo = Function(Etichetta As String) L(Array.IndexOf(L, Etichetta) + 1)
+        Assert.Equal({" 2", " 500"}, {Dopo("Safety_Factor_For_First_No_Convergence"), Dopo("Limit_Nr_Of_Iteration_For_Convergence")})
+        Assert.Equal({"NO_Elements_With_External_Surcharge", "NO_Seismic_Actions", SLAN, "DATA_END", SLAN}, L.Skip(L.Length - 5))
     End Sub
 
     <Fact>

@@ -8,6 +8,9 @@ Imports System.Windows.Forms
 
 Public Module TestSupport
 
+    ' The separator line of the programs' files.
+    Public Const SLAN As String = "__________________________________________________________________________"
+
     ' A new working directory for one test, made current, with the output folder and the folder
     ' of the test's own throwaway programs on PATH.
     Public Function NuovaCartella() As String
