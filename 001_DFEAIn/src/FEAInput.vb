@@ -103,11 +103,18 @@ Public Class FEAInput
     End Sub
 
     '---------------------------EDIT--------------------------------------------------------------
+    Private WithEvents Hub As AddForm
+
     Private Sub AddToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddToolStripMenuItem.Click
-        ' AddForm e i suoi bottoni riabilitano FEAInput
+        ' AddForm e i suoi bottoni riabilitano FEAInput; così pure AddForm nascosta o chiusa (Hub)
         Me.Enabled = False
         AddForm.Visible = True
         AddForm.BringToFront()
+        Hub = AddForm
+    End Sub
+
+    Private Sub Hub_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Hub.VisibleChanged, Hub.Disposed
+        If Not Hub.Visible Or Hub.IsDisposed Then Me.Enabled = True
     End Sub
 
     Private Sub ChangeElementsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChangeElementsToolStripMenuItem.Click

@@ -30,6 +30,7 @@ Public Class FsForm
         ITS = Val(ItsTextBox.Text)
 
         Me.Dispose()
+        FEAInput.Enabled = True
         FEAInput.BringToFront()
         FEAInput.Select()
     End Sub
