@@ -145,6 +145,11 @@ Public Class AddForm
                 MatRilevato(i) = Temp2(i)
             Next i
             RiDimIntVettore(NrStrati + 1, NrSo + 1, MostraSTR, MostraSTR)
+            RidimStringVettore(NrStrati + 1, NrSo + 1, Criterion, Criterion)
+            RidimSingleVettore(NrStrati + 1, NrSo + 1, ComprHB, ComprHB)
+            RidimSingleVettore(NrStrati + 1, NrSo + 1, GSIHB, GSIHB)
+            RidimSingleVettore(NrStrati + 1, NrSo + 1, miHB, miHB)
+            RidimSingleVettore(NrStrati + 1, NrSo + 1, DHB, DHB)
             RidimStringVettore(NrStrati + 1, NrSo + 1, ColElem, SoToCanc)
             ReDim ColElem(NrSo + 1)
             For i = 1 To NrSo
