@@ -54,7 +54,8 @@ Public Class FEAInput
                     If LIBERTA(k1, 2) = 0 Then e.Graphics.DrawLine(Pn, Pto1.X, Pto1.Y - 5, Pto1.X, Pto1.Y + 5)
                 End Using
             End If
-            If PtoSegnato(k1) = -1 Then DisegnaPuntoVirt(e.Graphics, Color.Red, XP(k1), YP(k1))
+            ' I segni possono essere meno dei punti (More Rows/Cols aggiunge punti senza segni)
+            If k1 <= UBound(PtoSegnato) AndAlso PtoSegnato(k1) = -1 Then DisegnaPuntoVirt(e.Graphics, Color.Red, XP(k1), YP(k1))
         Next k1
 
         If VisNumElementi = "SI" Then NumeraElementi(e.Graphics)
