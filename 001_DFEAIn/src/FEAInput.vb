@@ -54,7 +54,8 @@ Public Class FEAInput
                     If LIBERTA(k1, 2) = 0 Then e.Graphics.DrawLine(Pn, Pto1.X, Pto1.Y - 5, Pto1.X, Pto1.Y + 5)
                 End Using
             End If
-            If PtoSegnato(k1) = -1 Then DisegnaPuntoVirt(e.Graphics, Color.Red, XP(k1), YP(k1))
+            ' I segni possono essere meno dei punti (More Rows/Cols aggiunge punti senza segni)
+            If k1 <= UBound(PtoSegnato) AndAlso PtoSegnato(k1) = -1 Then DisegnaPuntoVirt(e.Graphics, Color.Red, XP(k1), YP(k1))
         Next k1
 
         If VisNumElementi = "SI" Then NumeraElementi(e.Graphics)
@@ -103,11 +104,18 @@ Public Class FEAInput
     End Sub
 
     '---------------------------EDIT--------------------------------------------------------------
+    Private WithEvents Hub As AddForm
+
     Private Sub AddToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddToolStripMenuItem.Click
-        ' AddForm e i suoi bottoni riabilitano FEAInput
+        ' AddForm e i suoi bottoni riabilitano FEAInput; così pure AddForm nascosta o chiusa (Hub)
         Me.Enabled = False
         AddForm.Visible = True
         AddForm.BringToFront()
+        Hub = AddForm
+    End Sub
+
+    Private Sub Hub_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Hub.VisibleChanged, Hub.Disposed
+        If Not Hub.Visible Or Hub.IsDisposed Then Me.Enabled = True
     End Sub
 
     Private Sub ChangeElementsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChangeElementsToolStripMenuItem.Click
