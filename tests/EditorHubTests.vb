@@ -36,12 +36,7 @@ Public Class EditorHubTests
     ' The editor showing a sample as File > Open leaves it, then Edit > Add.
     Private Sub Aggiungi(Nome As String)
         Finestra.Show()
-        File.Copy(Path.Combine(CartellaProgrammi(), Nome), Nome)
-        FileAperto = Path.Combine(Cartella, Nome)
-        FileSemplice = Nome
-        ApridatiGEO(FileAperto)
-        ZoomTutto()
-        Application.DoEvents()
+        ApriCampione(Nome)
         Finestra.AddToolStripMenuItem.PerformClick()
     End Sub
 

@@ -28,16 +28,6 @@ Public Class EditorTests
         Global.DFEAIn.My.MyProject.Forms.FEAInput = Nothing
     End Sub
 
-    ' A sample opened as File > Open does once the dialog has given its name.
-    Private Sub ApriCampione(Nome As String)
-        File.Copy(Path.Combine(CartellaProgrammi(), Nome), Nome)
-        FileAperto = Path.Combine(Cartella, Nome)
-        FileSemplice = Nome
-        ApridatiGEO(FileAperto)
-        ZoomTutto()
-        Finestra.Refresh()
-    End Sub
-
     ' Every fourth pixel below the menu bar that is not white.
     Private Function PixelDisegnati() As Integer
         Using Immagine As New Bitmap(Finestra.Width, Finestra.Height)

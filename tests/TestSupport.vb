@@ -57,6 +57,17 @@ Public Module TestSupport
         Return False
     End Function
 
+    ' A sample copied into the working directory and opened in the input editor, as File > Open does
+    ' once the dialog has given its name.
+    Public Sub ApriCampione(Nome As String)
+        File.Copy(Path.Combine(CartellaProgrammi(), Nome), Nome)
+        DFEAIn.ModDatidemo.FileAperto = Path.Combine(Environment.CurrentDirectory, Nome)
+        DFEAIn.ModDatidemo.FileSemplice = Nome
+        DFEAIn.ModDatidemo.ApridatiGEO(DFEAIn.ModDatidemo.FileAperto)
+        DFEAIn.ModVisual.ZoomTutto()
+        Global.DFEAIn.My.MyProject.Forms.FEAInput.Refresh()
+    End Sub
+
     ' Line N (1-based) of a file in the working directory.
     Public Function Riga(NomeFile As String, N As Integer) As String
         Return File.ReadAllLines(NomeFile)(N - 1)
