@@ -49,11 +49,6 @@ Public Class EditorHubTests
         Return File.ReadAllLines("0FEM.FEA")
     End Function
 
-    ' The line Passi after the first line equal to Etichetta.
-    Private Shared Function Dopo(Righe As String(), Etichetta As String, Optional Passi As Integer = 1) As String
-        Return Righe(Array.IndexOf(Righe, Etichetta) + Passi)
-    End Function
-
     ' Every node of 0FEM.FEA as "X Y BlockedX BlockedY".
     Private Shared Function Nodi(Righe As String()) As List(Of String)
         Dim I = Array.IndexOf(Righe, "Node__X_Y__BlockedX_BlockedY_XForce_YForce") + 1

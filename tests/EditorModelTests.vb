@@ -17,13 +17,6 @@ Public Class EditorModelTests
         Global.DFEAIn.My.MyProject.Forms.AddElemForm = Nothing
     End Sub
 
-    ' Opens a sample shipped beside the programs as File > Open does once the dialog has picked it.
-    Private Shared Sub Apri(Nome As String)
-        FileAperto = Path.Combine(CartellaProgrammi(), Nome)
-        FileSemplice = Nome
-        ApridatiGEO(FileAperto)
-    End Sub
-
     ' PreparaCalcoloFEM answers a run-time error with a MsgBox: GuardiaDialoghi closes it, so the
     ' test fails instead of hanging.
     Private Shared Sub SenzaMessaggi(Azione As Action)
@@ -32,12 +25,6 @@ Public Class EditorModelTests
             Assert.Empty(Guardia.Visti)
         End Using
     End Sub
-
-    ' The line of 0FEM.FEA that follows the first line equal to Etichetta.
-    Private Shared Function Dopo(Etichetta As String, Optional Passi As Integer = 1) As String
-        Dim Righe = File.ReadAllLines("0FEM.FEA")
-        Return Righe(Array.IndexOf(Righe, Etichetta) + Passi)
-    End Function
 
     ' The total of the (freedom, load) pairs 0FEM.FEA lists.
     Private Shared Function SommaCarichi() As Double
@@ -91,7 +78,7 @@ Public Class EditorModelTests
 
     <Fact>
     Public Sub ApridatiGEO_ReadsGroundwaterSlope()
-        Apri("GW_SLOPE.FEM")
+        ApriCampione("GW_SLOPE.FEM")
         Assert.Equal(24, NrElem)
         Assert.Equal(2, NrStrati)
         Assert.Equal({0, -1}, {SubmergedSoil(1), SubmergedSoil(2)})
@@ -105,7 +92,7 @@ Public Class EditorModelTests
 
     <Fact>
     Public Sub FsForm_AcceptSetsFactorsWritten()
-        Apri("DRY_SLOPE.FEM")
+        ApriCampione("DRY_SLOPE.FEM")
         Dim Fs = Global.DFEAIn.My.MyProject.Forms.FsForm
         Fs.Show()
         Assert.Equal({"1", "1.2", "1.4", "1.6", "1.8", "2", ""}, Fs.FsTextBox.Lines)
@@ -116,19 +103,21 @@ Public Class EditorModelTests
         Assert.True(Fs.IsDisposed)
         Assert.Equal(3, IFos)
         Scrivi0FEMFEA()
-        Assert.Equal(" 3", Dopo("Nr_Of_Safety_Factors"))
-        Assert.Equal({" 1.1", " 1.3", " 1.5"}, {Dopo("SF_Nr_&_SF", 2), Dopo("SF_Nr_&_SF", 5), Dopo("SF_Nr_&_SF", 8)})
-        Assert.Equal(" 1.5", Dopo("Safety_Factor_For_First_No_Convergence"))
-        Assert.Equal(" 300", Dopo("Limit_Nr_Of_Iteration_For_Convergence"))
+        Dim Righe = File.ReadAllLines("0FEM.FEA")
+        Assert.Equal(" 3", Dopo(Righe, "Nr_Of_Safety_Factors"))
+        Assert.Equal({" 1.1", " 1.3", " 1.5"}, {Dopo(Righe, "SF_Nr_&_SF", 2), Dopo(Righe, "SF_Nr_&_SF", 5), Dopo(Righe, "SF_Nr_&_SF", 8)})
+        Assert.Equal(" 1.5", Dopo(Righe, "Safety_Factor_For_First_No_Convergence"))
+        Assert.Equal(" 300", Dopo(Righe, "Limit_Nr_Of_Iteration_For_Convergence"))
     End Sub
 
     ' Issue 6.1: loads typed on a model read without any reach 0FEM.FEA through Check mesh.
     <Fact>
     Public Sub SurchargeTypedOnUnloadedModelReachesSolverInput()
-        Apri("DRY_SLOPE.FEM")
+        ApriCampione("DRY_SLOPE.FEM")
         Carica("-10", "-10", {1, 5})
         SenzaMessaggi(AddressOf PreparaCalcoloFEM)
-        Assert.Equal(" 2", Dopo("Nr_Of_Elements_With_External_Surcharge"))
+        Dim Righe = File.ReadAllLines("0FEM.FEA")
+        Assert.Equal(" 2", Dopo(Righe, "Nr_Of_Elements_With_External_Surcharge"))
         ' 10 kPa down on the 10 m crest.
         Assert.Equal(-100.0, SommaCarichi(), 3)
     End Sub
@@ -161,8 +150,9 @@ Public Class EditorModelTests
         Assert.Equal(1, NrElem)
         Assert.Equal(8, NrPunti)
         ScriviInput()
-        Assert.Equal(" 1", Dopo("Nr_Of_Elements"))
-        Dim Nodi = File.ReadAllLines("0FEM.FEA").SkipWhile(Function(S) S <> "Elem_Pt01_Pt02_Pt03_Pt04_Pt05_Pt06_Pt07_Pt08__Soil").Skip(2).Take(8)
+        Dim Righe = File.ReadAllLines("0FEM.FEA")
+        Assert.Equal(" 1", Dopo(Righe, "Nr_Of_Elements"))
+        Dim Nodi = Righe.SkipWhile(Function(S) S <> "Elem_Pt01_Pt02_Pt03_Pt04_Pt05_Pt06_Pt07_Pt08__Soil").Skip(2).Take(8)
         Assert.Equal(Enumerable.Range(1, 8), Nodi.Select(Function(S) CInt(Val(S))).OrderBy(Function(N) N))
     End Sub
 

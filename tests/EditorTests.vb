@@ -322,8 +322,7 @@ Public Class EditorTests
         Assert.Equal({"NODES_DEFINITION_Only_Positive_Co_Ordinates", " 93"}, {L(I), L(I + 2)})
         I += 5 + 93 * 6 + 1
         Assert.Equal({"SET_OF_SAFETY_FACTORS_&_FEM_ITERATION_PARAMETERS", " 6", " 1", " 1"}, {L(I), L(I + 2), L(I + 4), L(I + 5)})
-        Dim Dopo = Function(Etichetta As String) L(Array.IndexOf(L, Etichetta) + 1)
-        Assert.Equal({" 2", " 500"}, {Dopo("Safety_Factor_For_First_No_Convergence"), Dopo("Limit_Nr_Of_Iteration_For_Convergence")})
+        Assert.Equal({" 2", " 500"}, {Dopo(L, "Safety_Factor_For_First_No_Convergence"), Dopo(L, "Limit_Nr_Of_Iteration_For_Convergence")})
         Assert.Equal({"NO_Elements_With_External_Surcharge", "NO_Seismic_Actions", SLAN, "DATA_END", SLAN}, L.Skip(L.Length - 5))
     End Sub
 

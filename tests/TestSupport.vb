@@ -68,6 +68,11 @@ Public Module TestSupport
         Global.DFEAIn.My.MyProject.Forms.FEAInput.Refresh()
     End Sub
 
+    ' The line Passi after the first line equal to Etichetta.
+    Public Function Dopo(Righe As String(), Etichetta As String, Optional Passi As Integer = 1) As String
+        Return Righe(Array.IndexOf(Righe, Etichetta) + Passi)
+    End Function
+
     ' Line N (1-based) of a file in the working directory.
     Public Function Riga(NomeFile As String, N As Integer) As String
         Return File.ReadAllLines(NomeFile)(N - 1)
