@@ -1310,8 +1310,8 @@ StartOrdinaLatoSx:
 
 FineOrdinaLatoSx:
         'Punti centrali degli elementi
-        Indice = FirstElem(Col1) + NRElementiColonna(Col1) - 1
-        NewPtoCont = NewElem(Indice, 1)
+        Indice = FirstElem(Col1) - 1
+        NewPtoCont = NewElem(Indice, 7)
         ' When the last element has no left neighbour, the middle line starts from that element's
         ' own slot 1.
         Indice = LastElem(Col1)
