@@ -49,12 +49,6 @@ Public Class EditorHubTests
         Return File.ReadAllLines("0FEM.FEA")
     End Function
 
-    ' Every node of 0FEM.FEA as "X Y BlockedX BlockedY".
-    Private Shared Function Nodi(Righe As String()) As List(Of String)
-        Dim I = Array.IndexOf(Righe, "Node__X_Y__BlockedX_BlockedY_XForce_YForce") + 1
-        Return Enumerable.Range(0, CInt(Dopo(Righe, "Nr_Of_Nodes"))).Select(Function(N) String.Join(" ", Righe.Skip(I + N * 6 + 1).Take(4).Select(Function(S) S.Trim()))).ToList()
-    End Function
-
     ' A click on the overlay over the model point (X, Y).
     Private Sub ClicSu(X As Single, Y As Single)
         Dim Piano = Forme.PianoVirtualeZoom

@@ -194,14 +194,14 @@ Public Class EditorTests
         Forme.SicuroForm.Visible = True
         Forme.SicuroForm.YESButton.PerformClick()
         Assert.Equal(Elementi - 1, NrElem)
-        ' Check Mesh then gives the bottom element beside it, x 20..25 and now the 20th, its own corners.
+        ' Check Mesh then gives the bottom element beside it, x 20..25 and now the 20th, its own corners (with their freedoms).
         Using Guardia As New GuardiaDialoghi()
             Finestra.CheckMeshToolStripMenuItem.PerformClick()
         End Using
         Dim L = File.ReadAllLines("0FEM.FEA")
         Dim E = Array.IndexOf(L, "Elem_Pt01_Pt02_Pt03_Pt04_Pt05_Pt06_Pt07_Pt08__Soil") + 19 * 11 + 1
-        Dim N = Array.IndexOf(L, "Node__X_Y__BlockedX_BlockedY_XForce_YForce")
-        Assert.Equal({"20,0", "20,2", "25,2", "25,0"}, {1, 3, 5, 7}.Select(Function(K) L(N + CInt(L(E + K)) * 6 - 4).Trim() & "," & L(N + CInt(L(E + K)) * 6 - 3).Trim()))
+        Dim Punti = Nodi(L)
+        Assert.Equal({"20 0 0 0", "20 2 1 1", "25 2 1 1", "25 0 0 0"}, {1, 3, 5, 7}.Select(Function(K) Punti(CInt(L(E + K)) - 1)))
     End Sub
 
     <Fact>

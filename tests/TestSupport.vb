@@ -73,6 +73,12 @@ Public Module TestSupport
         Return Righe(Array.IndexOf(Righe, Etichetta) + Passi)
     End Function
 
+    ' Every node of 0FEM.FEA as "X Y BlockedX BlockedY".
+    Public Function Nodi(Righe As String()) As Collections.Generic.List(Of String)
+        Dim I = Array.IndexOf(Righe, "Node__X_Y__BlockedX_BlockedY_XForce_YForce") + 1
+        Return Enumerable.Range(0, CInt(Dopo(Righe, "Nr_Of_Nodes"))).Select(Function(N) String.Join(" ", Righe.Skip(I + N * 6 + 1).Take(4).Select(Function(S) S.Trim()))).ToList()
+    End Function
+
     ' Line N (1-based) of a file in the working directory.
     Public Function Riga(NomeFile As String, N As Integer) As String
         Return File.ReadAllLines(NomeFile)(N - 1)
