@@ -1223,6 +1223,7 @@ ProssimoInput1:
         InputStringa = LineInput(KAnal)
 
         NrEq = Val(InputStringa)
+        ReDim X1Eq(NrPunti + 1), Y1Eq(NrPunti + 1)
 
         InputStringa = LineInput(KAnal)
 
