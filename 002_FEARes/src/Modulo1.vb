@@ -438,7 +438,7 @@ Module Modulo1
                 If YP(Elem(I + 1, 4)) < YP(Elem(I, 4)) Then
                     Exit For
                 Else
-                    MaxSx = XP(Elem(1, 3)) - XP(Elem(I, 1))
+                    MaxSx = XP(Elem(I, 3)) - XP(Elem(1, 1))
                 End If
             Next I
             If MaxSx > MaxDx Then
@@ -1469,12 +1469,13 @@ FinecicloQL:
         '
         Cnt = Cnt + 1
         LineaKKK = FileSemplice
-        ' Finds the first "." in FileSemplice, and the base name is everything before it. Example:
-        ' "Pendio.FEM" stops at Cnt = 7 and gives "SynthOutput_Pendio_FEM.Text".
+        ' Finds the first "." in FileSemplice, and the base name is everything before it (the whole
+        ' name when it has none). Example: "Pendio.FEM" stops at Cnt = 7 and gives
+        ' "SynthOutput_Pendio_FEM.Text".
         Do
             LineaKKK = Left(FileSemplice, Cnt)
 
-            If Right(LineaKKK, 1) = "." Then Exit Do
+            If Right(LineaKKK, 1) = "." Or Cnt > Len(FileSemplice) Then Exit Do
             Cnt = Cnt + 1
         Loop
         LineaKKK = Left(LineaKKK, Cnt - 1)

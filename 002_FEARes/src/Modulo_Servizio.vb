@@ -90,7 +90,6 @@ Uscita:
       App_lu = "Nome_File_Dati"
       PrintLine(pippo, App_lu)
       App_lu = NomeFile
-      App_lu = "Navfac"
       If App_lu = "" Then
          App_lu = "0_FEM.FEM"
       End If

@@ -7,9 +7,9 @@ Partial Public Class Principale
         If OpzOut = "GRAFICOFSCICLI" Then
             ' stampiamo un grafico sintetico del F.S. vs cicli di scavo
             FormPrincipaleAcceso = "NO"
-            GraficoFsSpost.Visible = True
-            GraficoFsSpost.BringToFront()
-            GraficoFsSpost.Select()
+            GraficoFsSpostRelativi.Visible = True
+            GraficoFsSpostRelativi.BringToFront()
+            GraficoFsSpostRelativi.Select()
             Exit Sub
         End If
     End Sub
@@ -383,7 +383,7 @@ Partial Public Class Principale
                         If SpessoreMin = 0 Then SpessoreMin = 1
 
                         ' partendo sulla verticale, memorizza in x1,y1 e x2,y2 punto estremo sinist e dest che delimitano una linea di curv.
-                        For I2 = 1 To SpessoreMin + 1
+                        For I2 = 0 To SpessoreMin
                             ' Each pass of I2 draws one row across the element. X1,Y1 steps from
                             ' node K1 towards K3 and X2,Y2 from Coord3 towards Coord1, so every
                             ' row is a segment joining those two opposite edges. The colour map
@@ -580,6 +580,7 @@ Partial Public Class Principale
                 e.Graphics.FillPolygon(brush1, myPointsS, System.Drawing.Drawing2D.FillMode.Winding)
                 e.Graphics.DrawPolygon(pen1, myPointsS)
             Next I
+            pen1.Dispose()
         End If
 
         ' indica sotto a sx il nome della versione
@@ -855,7 +856,7 @@ Partial Public Class Principale
         StrFase = Strings.Right(StrApp, 1)
 
         If SottoTipoCalc = "STRESSDisegnati" Then
-            SottoTipoCalc = "STRESSATURAZIONE"
+            SottoTipoCalc = "STRESSATURATION"
         End If
 
         If FaseLavoro > 9 Then
