@@ -154,6 +154,9 @@ Public Class EditorModelTests
         Assert.Equal(" 1", Dopo(Righe, "Nr_Of_Elements"))
         Dim Nodi = Righe.SkipWhile(Function(S) S <> "Elem_Pt01_Pt02_Pt03_Pt04_Pt05_Pt06_Pt07_Pt08__Soil").Skip(2).Take(8)
         Assert.Equal(Enumerable.Range(1, 8), Nodi.Select(Function(S) CInt(Val(S))).OrderBy(Function(N) N))
+        ' Also when its corner coordinates add up to zero, x -3..0.
+        UnElemento(-3, 0, -3, 0)
+        Assert.Equal(1, NrElem)
     End Sub
 
 End Class

@@ -161,6 +161,8 @@ Public Class EditorTests
         Forme.AddGridForm.ButtonAccetta.Enabled = True
         Forme.AddGridForm.ButtonAccetta.PerformClick()
         Assert.Equal(6, NrElem)
+        ' Twelve corners and seventeen midside nodes, with no empty or doubled point left over.
+        Assert.Equal(29, NrPunti)
         VisNodi = "SI" : VisVincoli = "SI"
         Assert.True(PixelDisegnati() > 100)
     End Sub

@@ -63,9 +63,9 @@ Public Class AddElemForm
 
         QQGridTot = 0
         For a = 1 To 4
-            QQGridTot = QQGridTot + QQ1Grid(a) + QQ2Grid(a)
+            QQGridTot = QQGridTot + Math.Abs(QQ1Grid(a)) + Math.Abs(QQ2Grid(a))
         Next a
-        ' Integration, which adds the element, runs only when the eight coordinates do not sum to
+        ' Integration, which adds the element, runs only when some of the eight coordinates is not
         ' zero.
         If QQGridTot <> 0 Then
             Nr1ElMesh = 1 : Nr2ElMesh = 1

@@ -105,9 +105,9 @@ Public Class AddGridForm
 
         Somma = 0
         For t = 1 To 4
-            Somma = Somma + V(t) + V1(t)
+            Somma = Somma + Math.Abs(V(t)) + Math.Abs(V1(t))
         Next
-        ' No grid is built when the coordinates add up to exactly zero.
+        ' No grid is built when every coordinate is zero.
         If Somma <> 0 Then
 
             ' A single column goes through the "01" routines; any other count uses the normal grid
@@ -127,18 +127,18 @@ Public Class AddGridForm
             '''' Ridimensiono inoltre ElSegnato
             ReDim ElSegnato(NrElem + 1)
             Do
-                If PuntoProblema <> 0 Then BeccaPunti(PuntoProblema)
+                BeccaPunti(PuntoProblema)
                 If PuntoProblema < 0.5 Then Exit Do
                 Er = NrPunti - PuntoProblema
                 RidimSingleVettore(NrPunti + 1, Er + 1, XP, XP)
                 RidimSingleVettore(NrPunti + 1, Er + 1, YP, YP)
-                RiDimIntVettore(NrPunti + 1, Er + 1, ContPunto, ContPunto)
-                RiDimIntVettore(NrPunti + 1, Er + 1, TipoEl, TipoEl)
-                RiDimIntVettore(NrPunti + 1, Er + 1, MatElem, MatElem)
-                RidimSingleVettore(NrPunti + 1, Er + 1, Sovracc, Sovracc)
+                RiDimIntVettore(0, Er + 1, ContPunto, ContPunto)
+                RiDimIntVettore(NrElem + 1, Er + 1, TipoEl, TipoEl)
+                RiDimIntVettore(NrElem + 1, Er + 1, MatElem, MatElem)
+                RidimSingleVettore(NrElem + 1, Er + 1, Sovracc, Sovracc)
                 RidimSingleVettore(NrPunti + 1, Er + 1, CarPuntoH, CarPuntoH)
                 RidimSingleVettore(NrPunti + 1, Er + 1, CarPuntoV, CarPuntoV)
-                RiDimIntVettore(NrPunti + 1, Er + 1, ElSegnato, ElSegnato)
+                RiDimIntVettore(NrElem + 1, Er + 1, ElSegnato, ElSegnato)
                 RidimSingleMatrice2(NrPunti + 1, Er + 1, ForzePunti, ForzePunti)
                 RidimLiberta2(NrPunti + 1, Er + 1, LIBERTA, LIBERTA)
                 RidimSingleMatrice2(NrPunti + 1, Er + 1, TrapElem, TrapElem)

@@ -346,7 +346,7 @@ Module ModGriglia
     ''' Removes every point that no element references and shifts later points down. It stops early
     ''' once all remaining points have coordinates summing to zero, and reports that tail as empty.
     ''' </summary>
-    Public Sub BeccaPunti(ByVal PuntiBeccati As Object)
+    Public Sub BeccaPunti(ByRef PuntiBeccati As Object)
         Dim IPuntoRidotto As Integer
         Dim IPuntoInizio As Integer
         Dim SommaCoord As Single
