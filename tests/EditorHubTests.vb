@@ -185,6 +185,22 @@ Public Class EditorHubTests
         Assert.DoesNotContain("5 12 1 1", Nodi(Righe))
     End Sub
 
+    ' Surcharge on a box drawn from the bottom right to the top left around elements 6, 7, 10
+    ' and 11 (x 5..15, y 2..8).
+    <Fact>
+    Public Sub I5_SurchargeBoxDrawnBackwards()
+        Aggiungi("DRY_SLOPE.FEM")
+        Forme.AddForm.SurchargeButton.PerformClick()
+        Dim Sovraccarichi = Forme.SovraccarichiForm
+        Sovraccarichi.Seleziona.PerformClick()
+        ClicSu(15.5, 1.5)
+        ClicSu(4.5, 8.5)
+        Sovraccarichi.TextQ1.Text = "-10" : Sovraccarichi.TextQ2.Text = "-10"
+        Sovraccarichi.Accetta.PerformClick()
+        Forme.AddForm.Close()
+        Assert.Equal(" 4", Dopo(Controlla(), "Nr_Of_Elements_With_External_Surcharge"))
+    End Sub
+
     ' Build Triangle(s), case B: element 9 on the slope split along its diagonal (10, 8)-(15, 9).
     <Fact>
     Public Sub I5_BuildTriangles()

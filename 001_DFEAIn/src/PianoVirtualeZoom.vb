@@ -100,6 +100,13 @@ Public Class PianoVirtualeZoom
                     CoordDaDisASlope(X2m - 10, Y2m, Pto1.X, Pto1.Y)
                     X2m = Pto1.X
                     Y2m = Pto1.Y
+                    ' XP1..YP2 come from the corners as clicked, so they are sorted here too.
+                    If XP2 < XP1 Then
+                        AppSing = XP2 : XP2 = XP1 : XP1 = AppSing
+                    End If
+                    If YP1 < YP2 Then
+                        AppSing = YP2 : YP2 = YP1 : YP1 = AppSing
+                    End If
 
                     NumeroLibero = 0
                     ' An element counts as inside only when all eight of its nodes fall within
@@ -595,7 +602,7 @@ Finite:
         AltezzaForm = Me.Height
 
         If NrPunti = 1 Then
-            CoordDaDisASlope(AltezzaForm / 2, LarghezzaForm / 2, Pto1.X, Pto1.Y)
+            CoordDaDisASlope(LarghezzaForm / 2, AltezzaForm / 2, Pto1.X, Pto1.Y)
             DisegnaBIGPunto(e.Graphics, Color.Blue, Pto1.X, Pto1.Y)
         Else
 
@@ -612,7 +619,7 @@ Finite:
             GoTo 2222
 1111:       DisegnaRiquadro(e.Graphics, X1m, Y1m, X2m, Y2m)
             If ZOOMS = "SOVRAPPONIPUNTI" Then
-                If X1m + Y2m + X1m + Y2m = 0 Then GoTo 79
+                If X1m + Y1m + X2m + Y2m = 0 Then GoTo 79
                 Pto5.X = X1m
                 Pto5.Y = Y1m
                 ' The arrow shaft runs from the first corner to two thirds of the drag. Example:
