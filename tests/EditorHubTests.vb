@@ -107,6 +107,18 @@ Public Class EditorHubTests
         Assert.Equal({" 4", " 25", " 25", " 59.8", " 59.8", " 375.75", " .25", " 7071100", "Red"}, Strati.Skip(27).Take(9))
     End Sub
 
+    ' Geotech's forward button with GW_SLOPE's two soils keeps the first window.
+    <Fact>
+    Public Sub I5_GeotechForwardWithTwoSoils()
+        Aggiungi("GW_SLOPE.FEM")
+        Forme.AddForm.SoilButton.PerformClick()
+        Dim Schede = Forme.Schede8
+        Schede.ToolStripButton9.PerformClick()
+        Assert.Equal("/ Layer  1 /", Schede.ToolStripButton1.Text)
+        Schede.ToolStripButton2.PerformClick()
+        Assert.Equal("SOIL TYPE  2", Schede.LayerLabel.Text)
+    End Sub
+
     ' Stress Type on GW_SLOPE: effective acting and resisting stresses (type 3).
     <Fact>
     Public Sub I5_StressType()

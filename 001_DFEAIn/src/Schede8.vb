@@ -105,7 +105,7 @@ Public Class Schede8
         Scheda0 = Scheda0 + 1
         ' This clamps the window so the eight buttons end at the last layer: with NrStrati = 10,
         ' Scheda0 stops at 2 and the buttons show layers 3 to 10.
-        If (Scheda0 > NrStrati - 8) Then Scheda0 = NrStrati - 8
+        If (Scheda0 > NrStrati - 8) Then Scheda0 = Math.Max(NrStrati - 8, 0)
         ToolStripButton0.Text = "<<<"
         ToolStripButton1.Text = "/ Layer " + Str(Scheda0 + 1) + " /"
         ToolStripButton2.Text = "/ Layer " + Str(Scheda0 + 2) + " /"
