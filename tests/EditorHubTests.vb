@@ -244,4 +244,21 @@ Public Class EditorHubTests
         Assert.Equal({" 28", " 107"}, {Dopo(Righe, "Nr_Of_Elements"), Dopo(Righe, "Nr_Of_Nodes")})
     End Sub
 
+    ' The same with horizontal chosen after vertical without a click, as the keyboard does: the
+    ' row of element 5 (six elements) is doubled.
+    <Fact>
+    Public Sub I5_MoreRowsColsHorizontalByKeyboard()
+        Aggiungi("DRY_SLOPE.FEM")
+        Forme.AddForm.ButtonDividi.PerformClick()
+        Dim Dividi = Forme.FormMoreRowCols
+        ElementoSegnato = 5
+        Dividi.RadioVert.PerformClick()
+        Dividi.RadioOrizz.Checked = True
+        Dividi.ButtonVedi.PerformClick()
+        Dividi.ButtonRidefinisci.PerformClick()
+        Dividi.ButtonChiudi.PerformClick()
+        Dim Righe = Controlla()
+        Assert.Equal({" 30", " 113"}, {Dopo(Righe, "Nr_Of_Elements"), Dopo(Righe, "Nr_Of_Nodes")})
+    End Sub
+
 End Class

@@ -13,6 +13,11 @@ Public Class FormMoreRowCols
     End Sub
 
     Private Sub RadioVert_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioVert.CheckedChanged
+        ' Unchecked, as when the horizontal option is chosen without a click, means horizontal.
+        If Not Me.RadioVert.Checked Then
+            RadioOrizz_Click(sender, e)
+            Exit Sub
+        End If
         Me.RadioVert.Text = True
         TipoDivisioni = "VERT"
 
