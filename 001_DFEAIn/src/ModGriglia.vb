@@ -1042,6 +1042,9 @@ lab773:     Next Ipunto
             RiDimIntVettore(IAlt + 1, NrElem + 1, TipoEl, TipoEl)
             RiDimIntVettore(IAlt + 1, NrElem + 1, MatElem, MatElem)
             MatElem(NrElem) = TerrenoCorrente
+            For ISpezzato = 1 To 8
+                ELEM(NrElem, ISpezzato) = Doppio(ISpezzato)
+            Next ISpezzato
 
         Else
             VecchioNrPunti = NrPunti
@@ -1532,6 +1535,11 @@ lab773:     Next Ipunto
             Sovracc2H(iElemento02) = Sovracc2H(iElemento02 - 1)
             Sovracc1V(iElemento02) = Sovracc1V(iElemento02 - 1)
             Sovracc2V(iElemento02) = Sovracc2V(iElemento02 - 1)
+            Sovracc(iElemento02) = Sovracc(iElemento02 - 1)
+            CarElem(iElemento02, 1) = CarElem(iElemento02 - 1, 1)
+            CarElem(iElemento02, 2) = CarElem(iElemento02 - 1, 2)
+            TrapElem(iElemento02, 1) = TrapElem(iElemento02 - 1, 1)
+            TrapElem(iElemento02, 2) = TrapElem(iElemento02 - 1, 2)
         Next iElemento02
 
         ' The new part keeps corners 1, 5 and 7 and takes the diagonal points as nodes 2 to 4,
@@ -1615,6 +1623,11 @@ lab773:     Next Ipunto
             Sovracc2H(iElemento02) = Sovracc2H(iElemento02 - 1)
             Sovracc1V(iElemento02) = Sovracc1V(iElemento02 - 1)
             Sovracc2V(iElemento02) = Sovracc2V(iElemento02 - 1)
+            Sovracc(iElemento02) = Sovracc(iElemento02 - 1)
+            CarElem(iElemento02, 1) = CarElem(iElemento02 - 1, 1)
+            CarElem(iElemento02, 2) = CarElem(iElemento02 - 1, 2)
+            TrapElem(iElemento02, 1) = TrapElem(iElemento02 - 1, 1)
+            TrapElem(iElemento02, 2) = TrapElem(iElemento02 - 1, 2)
         Next iElemento02
 
         ' The new part keeps 1, 2, 3, 7 and 8 and takes the diagonal points as nodes 4 to 6, with

@@ -144,12 +144,13 @@ Module ModSchede
         ElseIf Falda = "N" Or TipologiaFalda = 0 Then
             GeoFalda.NoGWT.Checked = True
             GeoFalda.Height = 160
-        ElseIf Falda = "N" And FAGE = "T/E" And FRESIS = "T/E" Then
+        End If
+        If Falda = "N" And FAGE = "T/E" And FRESIS = "T/E" Then
             GeoFalda.RadioButton1.Checked = True
         ElseIf Falda = "Y" And FAGE = "T" And FRESIS = "E" And TipologiaFalda = 1 Then
             GeoFalda.RadioButton2.Checked = True
         ElseIf Falda = "Y" And FAGE = "T" And FRESIS = "E" And TipologiaFalda = 2 Then
-            GeoFalda.RadioButton2.Checked = True
+            GeoFalda.RadioButton3.Checked = True
         ElseIf Falda = "Y" And FAGE = "E" And FRESIS = "E" Then
             GeoFalda.RadioButton4.Checked = True
         End If

@@ -619,7 +619,7 @@ SottoZoom:
             For A = 1 To NrPunti
                 If A = i Then Exit For
                 ' Points closer than 0.001 in both X and Y count as the same point.
-                If Math.Abs(XP(i) - XP(A)) > 0.001 Or Math.Abs(YP(i) - YP(A)) > 0.001 Then Exit For
+                If Math.Abs(XP(i) - XP(A)) > 0.001 Or Math.Abs(YP(i) - YP(A)) > 0.001 Then Continue For
                 Cont = Cont + 1
                 ' References to A are redirected to i. XP, YP and NrPunti stay unchanged.
                 For El = 1 To NrElem
