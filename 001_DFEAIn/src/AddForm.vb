@@ -84,9 +84,9 @@ Public Class AddForm
         Dim NrSo As Integer
         NrSo = Val(NrSoilText.Text)
 
-        ' Val gives 0 for empty or non-numeric text, so a blank or zero layer count only beeps and
-        ' leaves every layer array untouched.
-        If NrSo = 0 Then
+        ' Val gives 0 for empty or non-numeric text, so a blank, zero or negative layer count only
+        ' beeps and leaves every layer array untouched.
+        If NrSo <= 0 Then
             Beep()
             Exit Sub
         End If

@@ -11,15 +11,18 @@ Public Class ChangeElemForm
         TextSoil.Text = ""
         TextSurcharge.Text = ""
 
-        ' Counts the elements flagged -1, and the caption shows that count when it is above one.
+        ' Counts the elements flagged -1, and the caption shows that count when it is above one,
+        ' else the flagged element, or with none flagged the double-clicked one.
+        ElementiSegArr = ElementoSegnato
         For ContaEL = 1 To NrElem
             If ElSegnato(ContaEL) = -1 Then
                 NumEle = NumEle + 1
+                ElementiSegArr = ContaEL
             End If
-            ElementiSegArr = ContaEL
         Next
         If NumEle = 0 Or NumEle = 1 Then
             StrImp = "Change element Nr. " & Str(ElementiSegArr)
+            Text = StrImp
         End If
         If NumEle > 1 Then
             StrImp = "Change Nr. " & Str(NumEle) & " Elements"

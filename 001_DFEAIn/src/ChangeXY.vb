@@ -25,7 +25,7 @@ Public Class ChangeXY
 
     Private Sub Change_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Change.Click
 
-        ' The undo save is taken before the corner check, so a refused edit still records one.
+        ' The undo save is taken before the corner check; a refused edit takes the counter back.
         NumeroSalva = NumeroSalva + 1
         'SALVO IL PUNTO DEL SALVATAGGIO RELATIVO AL NUMERO SALVA PER IL TASTO UNDO
         SalvataggioGrid(1)
@@ -58,6 +58,7 @@ Public Class ChangeXY
         GoTo FINITO
 P_NodeInside:
         MsgBox("Warning - This point can't be edited - Operation valid for corners only")
+        NumeroSalva = NumeroSalva - 1
 FINITO:
 
         PuntoEvidente = PtoSupport

@@ -47,10 +47,10 @@ Public Class GeoFalda
         Dim NuovoNrDati As Integer, ii As Integer
         Dim Dati() As Single, DatiInt() As Integer, DatiStringa() As String
 
-        ' Val gives 0 for empty or non-numeric text, so that case beeps and leaves the arrays and
-        ' NrStrati untouched.
+        ' Val gives 0 for empty or non-numeric text, so that case, like a negative count, beeps and
+        ' leaves the arrays and NrStrati untouched.
         NuovoNrDati = Val(NrSuoliText.Text)
-        If NuovoNrDati = 0 Then
+        If NuovoNrDati <= 0 Then
             Beep()
             Exit Sub
         End If

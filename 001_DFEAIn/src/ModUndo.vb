@@ -13,7 +13,7 @@ Module ModUndo
 
 		' Cancella i File
 		Do Until NumeroSalva = 0
-			stringa = NomeSalva & Left(FileNr, 1)
+			stringa = NomeSalva & Left(NumeroSalva, 1)
 			Kill(stringa)
 			NumeroSalva = NumeroSalva - 1
 		Loop
