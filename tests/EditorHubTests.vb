@@ -107,6 +107,18 @@ Public Class EditorHubTests
         Assert.Equal({" 4", " 25", " 25", " 59.8", " 59.8", " 375.75", " .25", " 7071100", "Red"}, Strati.Skip(27).Take(9))
     End Sub
 
+    ' Geotech's forward button with GW_SLOPE's two soils keeps the first window.
+    <Fact>
+    Public Sub I5_GeotechForwardWithTwoSoils()
+        Aggiungi("GW_SLOPE.FEM")
+        Forme.AddForm.SoilButton.PerformClick()
+        Dim Schede = Forme.Schede8
+        Schede.ToolStripButton9.PerformClick()
+        Assert.Equal("/ Layer  1 /", Schede.ToolStripButton1.Text)
+        Schede.ToolStripButton2.PerformClick()
+        Assert.Equal("SOIL TYPE  2", Schede.LayerLabel.Text)
+    End Sub
+
     ' Stress Type on GW_SLOPE: effective acting and resisting stresses (type 3).
     <Fact>
     Public Sub I5_StressType()
@@ -185,6 +197,22 @@ Public Class EditorHubTests
         Assert.DoesNotContain("5 12 1 1", Nodi(Righe))
     End Sub
 
+    ' Surcharge on a box drawn from the bottom right to the top left around elements 6, 7, 10
+    ' and 11 (x 5..15, y 2..8).
+    <Fact>
+    Public Sub I5_SurchargeBoxDrawnBackwards()
+        Aggiungi("DRY_SLOPE.FEM")
+        Forme.AddForm.SurchargeButton.PerformClick()
+        Dim Sovraccarichi = Forme.SovraccarichiForm
+        Sovraccarichi.Seleziona.PerformClick()
+        ClicSu(15.5, 1.5)
+        ClicSu(4.5, 8.5)
+        Sovraccarichi.TextQ1.Text = "-10" : Sovraccarichi.TextQ2.Text = "-10"
+        Sovraccarichi.Accetta.PerformClick()
+        Forme.AddForm.Close()
+        Assert.Equal(" 4", Dopo(Controlla(), "Nr_Of_Elements_With_External_Surcharge"))
+    End Sub
+
     ' Build Triangle(s), case B: element 9 on the slope split along its diagonal (10, 8)-(15, 9).
     <Fact>
     Public Sub I5_BuildTriangles()
@@ -214,6 +242,23 @@ Public Class EditorHubTests
         Dividi.ButtonChiudi.PerformClick()
         Dim Righe = Controlla()
         Assert.Equal({" 28", " 107"}, {Dopo(Righe, "Nr_Of_Elements"), Dopo(Righe, "Nr_Of_Nodes")})
+    End Sub
+
+    ' The same with horizontal chosen after vertical without a click, as the keyboard does: the
+    ' row of element 5 (six elements) is doubled.
+    <Fact>
+    Public Sub I5_MoreRowsColsHorizontalByKeyboard()
+        Aggiungi("DRY_SLOPE.FEM")
+        Forme.AddForm.ButtonDividi.PerformClick()
+        Dim Dividi = Forme.FormMoreRowCols
+        ElementoSegnato = 5
+        Dividi.RadioVert.PerformClick()
+        Dividi.RadioOrizz.Checked = True
+        Dividi.ButtonVedi.PerformClick()
+        Dividi.ButtonRidefinisci.PerformClick()
+        Dividi.ButtonChiudi.PerformClick()
+        Dim Righe = Controlla()
+        Assert.Equal({" 30", " 113"}, {Dopo(Righe, "Nr_Of_Elements"), Dopo(Righe, "Nr_Of_Nodes")})
     End Sub
 
 End Class
