@@ -90,6 +90,25 @@ Public Class EditorModelTests
         Assert.Equal(0, NrElemCarichi)
     End Sub
 
+    ' An OLD file (dashed first line) has neither the criterion line nor the four Hoek-Brown lines
+    ' per stratum.
+    <Fact>
+    Public Sub ApridatiGEO_ReadsOldFormat()
+        Dim Zeri = String.Concat(Enumerable.Repeat(vbCrLf & "0", 4))
+        ApriCampione("DRY_SLOPE.FEM", Function(T) T.Replace("_FEA_Slope_2013", "---------------").Replace("MOHR-COULOMB" & vbCrLf, "").Replace("Yellow" & Zeri, "Yellow"))
+        Assert.Equal("OLD", Versione)
+        Assert.Equal({30000.0F, 19.0F}, {EY(1), Gamat(1)})
+        Assert.Equal({24, 93}, {NrElem, NrPunti})
+    End Sub
+
+    ' A file's nodal loads (node 5: 2 across, -3 down) stay on their node.
+    <Fact>
+    Public Sub ApridatiGEO_KeepsNodalLoads()
+        ApriCampione("GW_SLOPE.FEM", Function(T) T.Replace("Nr_Of_Loaded_Nodes" & vbCrLf & "0" & vbCrLf & "Node_H_V" & vbCrLf,
+            String.Join(vbCrLf, {"Nr_Of_Loaded_Nodes", "1", "Node_H_V", "5", "2", "-3", SLAN, ""})))
+        Assert.Equal({2.0F, -3.0F}, {CarPuntoH(5), CarPuntoV(5)})
+    End Sub
+
     <Fact>
     Public Sub FsForm_AcceptSetsFactorsWritten()
         ApriCampione("DRY_SLOPE.FEM")

@@ -317,8 +317,9 @@ Public Class EditorTests
         Dim L = File.ReadAllLines("0FEM.FEA")
         Assert.StartsWith("_FEA_Slope_2013", L(0))
         Assert.Equal({" .0001", " 144", "Y", " 1", " 2"}, {L(4), L(7), L(9), L(23), L(27)})
-        ' Strata: 9 lines each from line 30.
-        Assert.Equal({" 20", " 10.19", " 32", " 0", " 15", " .3", " 40000", "Gray"}, L.Skip(29 + 9 + 1).Take(8))
+        ' Strata: 9 lines each from line 30, the first the stratum's number.
+        Assert.Equal(" 1", L(29))
+        Assert.Equal({" 2", " 20", " 10.19", " 32", " 0", " 15", " .3", " 40000", "Gray"}, L.Skip(29 + 9).Take(9))
         Dim I = 29 + 2 * 9 + 1
         Assert.Equal({"ELEMENTS_CHARACTERIZATION", " 24"}, {L(I), L(I + 2)})
         For E = 0 To 23

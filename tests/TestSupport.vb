@@ -57,10 +57,10 @@ Public Module TestSupport
         Return False
     End Function
 
-    ' A sample copied into the working directory and opened in the input editor, as File > Open does
-    ' once the dialog has given its name.
-    Public Sub ApriCampione(Nome As String)
-        File.Copy(Path.Combine(CartellaProgrammi(), Nome), Nome)
+    ' A sample copied into the working directory (its text changed by Cambia, when given) and opened
+    ' in the input editor, as File > Open does once the dialog has given its name.
+    Public Sub ApriCampione(Nome As String, Optional Cambia As Func(Of String, String) = Nothing)
+        File.WriteAllText(Nome, If(Cambia, Function(T) T)(File.ReadAllText(Path.Combine(CartellaProgrammi(), Nome))))
         DFEAIn.ModDatidemo.FileAperto = Path.Combine(Environment.CurrentDirectory, Nome)
         DFEAIn.ModDatidemo.FileSemplice = Nome
         DFEAIn.ModDatidemo.ApridatiGEO(DFEAIn.ModDatidemo.FileAperto)

@@ -321,6 +321,7 @@ Module ModDatidemo
                 SubmergedSoil(i) = -1
 
             End If
+            MatRilevato(i) = MatElem(i)
             Criterion(i) = "MOHR-COULOMB"
             ' Only files newer than 2012 carry a failure-criterion line per stratum. Other files
             ' default to MOHR-COULOMB.
@@ -364,7 +365,7 @@ Module ModDatidemo
             If ColElem(i) = "Grigio" Then ColElem(i) = "Gray"
 
             'parametri del secondo criterio di rottura
-            If Versione <> "2012" Then
+            If Versione <> "2012" And Versione <> "OLD" Then
 
                 s = LineInput(Nf)
                 ComprHB(i) = s
@@ -445,7 +446,7 @@ Module ModDatidemo
         ReDim ELEM(NrElem + 1, 9)
 
         ' MatElem is redimensioned from one entry per stratum to one per element. ReDim without
-        ' Preserve drops the stratum values read above.
+        ' Preserve drops the stratum values read above; MatRilevato keeps them.
         ReDim MatElem(NrElem + 1) 'riservate fem notazione
         ReDim Steering(NrElem + 1, 17)
         LineaLetta = LineInput(Nf)
@@ -481,6 +482,8 @@ Module ModDatidemo
         LineaLetta = LineInput(Nf)
         ReDim XP(NrPunti + 1)
         ReDim YP(NrPunti + 1)
+        ReDim CarPuntoV(NrPunti + 1)
+        ReDim CarPuntoH(NrPunti + 1)
 
         ReDim LIBERTA(NrPunti + 1, 3)
         For i = 1 To NrPunti
@@ -763,10 +766,10 @@ Module ModDatidemo
         End If
 
 
-        ' ReDim without Preserve leaves CarPuntoV and CarPuntoH all zero after opening.
-        ' Scrivi0FEMFEA rebuilds them from element surcharges when there are any.
-        ReDim CarPuntoV(NrPunti + 1)
-        ReDim CarPuntoH(NrPunti + 1)
+        ' CarPuntoV and CarPuntoH keep the nodal loads read above. Scrivi0FEMFEA rebuilds them
+        ' from element surcharges when there are any.
+        ReDim Preserve CarPuntoV(NrPunti + 1)
+        ReDim Preserve CarPuntoH(NrPunti + 1)
 
         ReDim PtoSegnato(NrPunti + 1)
 

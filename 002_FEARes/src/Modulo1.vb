@@ -1025,7 +1025,7 @@ ApriDatiNuovaVersione:
             If ColElem(I) = "Bianco" Then ColElem(I) = "White"
             If ColElem(I) = "Grigio" Then ColElem(I) = "Gray"
             'NEW VERSION 2012
-            If VersioneInput = "2012" Then GoTo ProssimoStrato
+            If VersioneInput = "2012" Or VersioneInput = "OLD" Then GoTo ProssimoStrato
             'Read parameters at peak
             VarReale = LineInput(KAnal)
             Phi1(I) = VarReale
