@@ -260,6 +260,22 @@ Public Class EditorTests
         Assert.True(PixelDisegnati() < Suoli)
     End Sub
 
+    ' A load rising from zero on element 10, whose top side ends at (15, 6.5): its bar at that end
+    ' is the tallest, one seventh of the window, and stands on the node itself.
+    <Fact>
+    Public Sub I10_LoadsDrawnOnTheirNodes()
+        Avvia()
+        ApriCampione("DRY_SLOPE.FEM")
+        VisSuoli = "NO" : VisCarichi = "SI"
+        Sovracc1V(10) = 0 : Sovracc2V(10) = -10
+        Dim X, Y As Single
+        CoordDaSlopeADis(15, 6.5, X, Y)
+        Using Immagine As New Bitmap(Finestra.Width, Finestra.Height)
+            Finestra.DrawToBitmap(Immagine, New Rectangle(0, 0, Finestra.Width, Finestra.Height))
+            Assert.NotEqual(Color.White.ToArgb(), Immagine.GetPixel(CInt(X), CInt(Y) - Finestra.Height \ 7 + 2).ToArgb())
+        End Using
+    End Sub
+
     <Fact>
     Public Sub I11_ToleranceAndCounts()
         Avvia()

@@ -141,8 +141,8 @@ Module ModGrafica
         If FattScalaY < FattScalaX Then FattScalaDis = FattScalaY 'se scala y < scala x, scala dis=scala y
         ' FattMagnify must not be zero. Values above 1 shrink the drawing by that factor.
         FattScalaDis = FattScalaDis / FattMagnify
-        XCenter = AltezzaForm / 2
-        YCenter = LarghezzaForm / 2
+        XCenter = LarghezzaForm / 2
+        YCenter = AltezzaForm / 2
 
         LarghezzaPendio = XMaxPendio - XMinPendio
         AltezzaPendio = YMaxPendio - YMinPendio
@@ -307,13 +307,15 @@ Module ModGrafica
         For nnn As Integer = 1 To NrElem
             If Sovracc1V(nnn) > max Then max = Sovracc1V(nnn)
             If Sovracc1V(nnn) < min Then min = Sovracc1V(nnn)
+            If Sovracc2V(nnn) > max Then max = Sovracc2V(nnn)
+            If Sovracc2V(nnn) < min Then min = Sovracc2V(nnn)
         Next
         If -min > max Then max = -min
 
         Dim myPen As Pen = System.Drawing.Pens.Black
         Dim myBrush As Brush = System.Drawing.Brushes.AntiqueWhite
         Dim Pto01, Pto02, Pto03, Pto04 As Point
-        Dim xP1, yP1, xP2, yP2, xP3, yP3, xP4, yP4 As Integer
+        Dim xP1, yP1, xP2, yP2, xP3, yP3, xP4, yP4 As Single
         ' Each loaded element gets a quadrilateral on its edge from node 3 to node 5. The offsets
         ' h1 and h2 at the two ends are added to screen Y, so positive loads draw downward.
         For nnn As Integer = 1 To NrElem
@@ -321,17 +323,16 @@ Module ModGrafica
             If Sovracc1V(nnn) + Sovracc2V(nnn) = 0 Then
                 Continue For
             End If
-            ' The bar heights are scaled against the largest first load in size, which gets h pixels. The
-            ' second load uses the same divisor, so it is not limited to h.
+            ' The bar heights are scaled against the largest load in size, which gets h pixels.
             h1 = CInt(((Sovracc1V(nnn) / max) * h))
             h2 = CInt(((Sovracc2V(nnn) / max) * h))
 
-            xP1 = CInt(XP(ELEM(nnn, 3)))
-            yP1 = CInt(YP(ELEM(nnn, 3)))
+            xP1 = XP(ELEM(nnn, 3))
+            yP1 = YP(ELEM(nnn, 3))
             xP2 = xP1
             yP2 = yP1
-            xP3 = CInt(XP(ELEM(nnn, 5)))
-            yP3 = CInt(YP(ELEM(nnn, 5)))
+            xP3 = XP(ELEM(nnn, 5))
+            yP3 = YP(ELEM(nnn, 5))
             xP4 = xP3
             yP4 = yP3
             CoordDaSlopeADis(xP1, yP1, Pto01.X, Pto01.Y)
