@@ -162,6 +162,16 @@ Public Class EditorModelTests
         Assert.Equal(-105.0, SommaCarichi(), 3)
     End Sub
 
+    ' CaricaPunti: ends 2 and 4 on the 4 m top side load 12 in all.
+    <Fact>
+    Public Sub CaricaPuntiLoadsTheWholeTrapezoid()
+        UnElemento(0, 4, 0, 4)
+        ReDim TrapElem(NrElem + 1, 2)
+        TrapElem(1, 1) = 2 : TrapElem(1, 2) = 4
+        CaricaPunti()
+        Assert.Equal(12.0, CarPuntoV.Sum(), 3)
+    End Sub
+
     ' Issue 6.4: one accepted element is one element, with its eight nodes.
     <Fact>
     Public Sub AddElemFormAddsOneElement()

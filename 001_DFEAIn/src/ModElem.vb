@@ -199,9 +199,8 @@ FineUnitaElementare1:
 
         For ElemAux = 1 To NrElem
 
-            ' An element is skipped when its two end values sum to zero, which also skips equal
-            ' values of opposite sign.
-            If TrapElem(ElemAux, 1) + TrapElem(ElemAux, 2) = 0 Then
+            ' An element is skipped when both end values are zero.
+            If TrapElem(ElemAux, 1) = 0 And TrapElem(ElemAux, 2) = 0 Then
                 GoTo FineUnitaElementare2
             End If
 
@@ -221,8 +220,8 @@ FineUnitaElementare1:
             Differenza = Luce - Minimo
 
             ' With both ends negative, both parts take a negative sign. With ends of opposite
-            ' sign, the uniform part is negated and the variable part becomes the sum of both
-            ' magnitudes.
+            ' sign, the variable part becomes the sum of both magnitudes with the sign of the
+            ' larger end, and the uniform part takes the sign of the smaller end.
             If TrapElem(ElemAux, 1) < 0 And TrapElem(ElemAux, 2) < 0 Then
                 Differenza = -Differenza
                 Minimo = -Minimo
@@ -230,6 +229,10 @@ FineUnitaElementare1:
             If TrapElem(ElemAux, 1) * TrapElem(ElemAux, 2) < 0 Then
                 Minimo = -Minimo
                 Differenza = X1 + X2
+                If (LatoApp = "SX" And TrapElem(ElemAux, 1) < 0) Or (LatoApp = "DX" And TrapElem(ElemAux, 2) < 0) Then
+                    Minimo = -Minimo
+                    Differenza = -Differenza
+                End If
             End If
 
             ' The uniform part is distributed like a constant load, 1/6, 2/3, 1/6.
@@ -243,7 +246,7 @@ FineUnitaElementare1:
 
             'Ora calcoli la parte variabile
             Luce = A * Differenza
-            SuppA = Differenza / 6
+            SuppA = Luce / 6
             B = SuppA * 2
 
             ' The end share of the variable part goes only to the corner on the larger side: node
