@@ -262,6 +262,22 @@ Public Class EditorTests
         Assert.True(PixelDisegnati() < Suoli)
     End Sub
 
+    ' A load rising from zero on element 10, whose top side ends at (15, 6.5): its bar at that end
+    ' is the tallest, one seventh of the window, and stands on the node itself.
+    <Fact>
+    Public Sub I10_LoadsDrawnOnTheirNodes()
+        Avvia()
+        ApriCampione("DRY_SLOPE.FEM")
+        VisSuoli = "NO" : VisCarichi = "SI"
+        Sovracc1V(10) = 0 : Sovracc2V(10) = -10
+        Dim X, Y As Single
+        CoordDaSlopeADis(15, 6.5, X, Y)
+        Using Immagine As New Bitmap(Finestra.Width, Finestra.Height)
+            Finestra.DrawToBitmap(Immagine, New Rectangle(0, 0, Finestra.Width, Finestra.Height))
+            Assert.NotEqual(Color.White.ToArgb(), Immagine.GetPixel(CInt(X), CInt(Y) - Finestra.Height \ 7 + 2).ToArgb())
+        End Using
+    End Sub
+
     <Fact>
     Public Sub I11_ToleranceAndCounts()
         Avvia()
@@ -319,8 +335,9 @@ Public Class EditorTests
         Dim L = File.ReadAllLines("0FEM.FEA")
         Assert.StartsWith("_FEA_Slope_2013", L(0))
         Assert.Equal({" .0001", " 144", "Y", " 1", " 2"}, {L(4), L(7), L(9), L(23), L(27)})
-        ' Strata: 9 lines each from line 30.
-        Assert.Equal({" 20", " 10.19", " 32", " 0", " 15", " .3", " 40000", "Gray"}, L.Skip(29 + 9 + 1).Take(8))
+        ' Strata: 9 lines each from line 30, the first the stratum's number.
+        Assert.Equal(" 1", L(29))
+        Assert.Equal({" 2", " 20", " 10.19", " 32", " 0", " 15", " .3", " 40000", "Gray"}, L.Skip(29 + 9).Take(9))
         Dim I = 29 + 2 * 9 + 1
         Assert.Equal({"ELEMENTS_CHARACTERIZATION", " 24"}, {L(I), L(I + 2)})
         For E = 0 To 23
