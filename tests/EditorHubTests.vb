@@ -119,12 +119,17 @@ Public Class EditorHubTests
         Assert.Equal("SOIL TYPE  2", Schede.LayerLabel.Text)
     End Sub
 
-    ' Stress Type on GW_SLOPE: effective acting and resisting stresses (type 3).
+    ' Stress Type on GW_SLOPE: effective acting and resisting stresses (type 3), kept when the window
+    ' is opened again.
     <Fact>
     Public Sub I5_StressType()
         Aggiungi("GW_SLOPE.FEM")
         Forme.AddForm.GWButton.PerformClick()
         Forme.GeoFalda.RadioButton4.PerformClick()
+        Forme.GeoFalda.ButtonAccetta.PerformClick()
+        Forme.GeoFalda.ButtonClose.PerformClick()
+        ' Opened again and accepted as it shows, the window keeps type 3.
+        Forme.AddForm.GWButton.PerformClick()
         Forme.GeoFalda.ButtonAccetta.PerformClick()
         Forme.GeoFalda.ButtonClose.PerformClick()
         Forme.AddForm.Close()

@@ -153,9 +153,9 @@ Public Class GeoFalda
     Private Sub GeoFalda_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call ScriviGEOForm()   'Restore the data in the form
         NrSuoliText.Text = Str(NrStrati)
-        ' Checking RadioButton2 runs its handler on every load, setting TipologiaFalda to 1 and
-        ' the labels to Total/Effective Stress.
-        RadioButton2.Checked = True
+        ' Without a water table, checking RadioButton2 runs its handler, setting TipologiaFalda to 1
+        ' and the labels to Total/Effective Stress; with one, ScriviGEOForm has checked its type.
+        If Falda <> "Y" Then RadioButton2.Checked = True
     End Sub
 
     Private Sub ButtonAccetta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonAccetta.Click
