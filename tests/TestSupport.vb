@@ -88,12 +88,14 @@ End Module
 
 ' Closes every modal dialog (message box, print dialog, preview) as soon as it shows, noting its type,
 ' so that no test waits on one. A file dialog is answered instead with FileDaAprire, when one is set,
-' typed as its file name and opened, as a user would.
+' typed as its file name and opened, as a user would; with Accetta set, a dialog with an accept
+' button (the print dialog's OK) is accepted.
 Public Class GuardiaDialoghi
     Implements IDisposable
 
     Public ReadOnly Visti As New List(Of String)
     Public FileDaAprire As String
+    Public Accetta As Boolean
     Private ReadOnly Chiusi As New HashSet(Of Form)
     Private WithEvents Orologio As New Timer With {.Interval = 200, .Enabled = True}
 
@@ -107,7 +109,7 @@ Public Class GuardiaDialoghi
                 Continue For
             End If
             If Chiusi.Add(Dialogo) Then Visti.Add(Dialogo.GetType().Name)
-            Dialogo.Close()
+            If Accetta And Dialogo.AcceptButton IsNot Nothing Then Dialogo.AcceptButton.PerformClick() Else Dialogo.Close()
         Next
     End Sub
 

@@ -244,7 +244,7 @@ Public Class GraficoFsSpost
         Dim ris As DialogResult = PrintDialog1.ShowDialog()
         PrintForm1.PrinterSettings = Me.PrintDialog1.PrinterSettings
         ' PrintAction is PrintToPreview, so this opens a preview.
-        PrintForm1.Print()
+        If ris = DialogResult.OK Then PrintForm1.Print()
         OpzOut = "FATTO"
         BackColor = coloresfondo
         Refresh()

@@ -307,10 +307,11 @@ Public Class GraficoFsSpostRelativi
         Stampa.Visible = False
         Chiudi.Visible = False
 
-        PrintDialog1.ShowDialog()
+        If PrintDialog1.ShowDialog() = DialogResult.OK Then
 
-        PrintForm1.PrinterSettings = PrintDialog1.PrinterSettings
-        PrintForm1.Print()
+            PrintForm1.PrinterSettings = PrintDialog1.PrinterSettings
+            PrintForm1.Print()
+        End If
 
         OpzOut = "FATTO"
         BackColor = ColSfondo

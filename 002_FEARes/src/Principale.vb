@@ -1058,11 +1058,11 @@ Partial Public Class Principale
         NextPhase.Visible = False
         MenuStrip1.Visible = False
 
-        PrintDialog1.ShowDialog()
-        PrintForm1.PrinterSettings = PrintDialog1.PrinterSettings
+        If PrintDialog1.ShowDialog() = DialogResult.OK Then
+            PrintForm1.PrinterSettings = PrintDialog1.PrinterSettings
 
-        PrintForm1.Print()
-        PrintForm1.Print()
+            PrintForm1.Print()
+        End If
 
         OpzOut = "FATTO"
 
