@@ -55,6 +55,8 @@ Public Class GraficoFsSpost
             End If
         Next ik
         Hal = FSmax - FSmin
+        ' One phase, or equal factors, leave no spread: 1 keeps the scale finite.
+        If Hal = 0 Then Hal = 1
         pp.X = Xc
         pp.Y = Yc
         pa.X = Wlar
@@ -130,9 +132,9 @@ Public Class GraficoFsSpost
 
         SpostMax = MaxDispl(1) * 1000
         F3 = 1
-        ' Loops until the scaled value reaches at least 1, so it ends only for a nonzero
-        ' MaxDispl0. For example, 0.0004 m gives 0.4 mm, F3 becomes 10 and F3a becomes 4.
-        While Int(MaxDispl0 * 1000 * F3) = 0
+        ' Loops until the scaled value reaches at least 1; a zero MaxDispl0 leaves F3 at 1. For
+        ' example, 0.0004 m gives 0.4 mm, F3 becomes 10 and F3a becomes 4 (tenths of a mm).
+        While MaxDispl0 <> 0 And Int(MaxDispl0 * 1000 * F3) = 0
             F3 = F3 * 10
         End While
         F3a = Int(MaxDispl0 * 1000 * F3)
@@ -143,6 +145,8 @@ Public Class GraficoFsSpost
         ' F3 carries over from the loop above and is only ever multiplied. For example, 0.0123 m
         ' with F3 = 1 gives 12.3, which rounds up to Vet = 13.
         Vet = Int(MaxDisplacement * 1000 * F3) + 1 ' Arrotonda per eccesso al mm intero
+        ' Both back in mm, e.g. F3a 4 with F3 10 gives 0.4.
+        Vet = Vet / F3 : F3a = F3a / F3
         ' The vertical span of the axis in metres. With F3a = 4 and Vet = 13 it is 0.009.
         hh = (Vet - F3a) / 1000 ' Spostamento max in metri
         lu = CSng(0.95 * base) ' Base spostamenti in pixel

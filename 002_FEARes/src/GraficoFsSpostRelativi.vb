@@ -75,6 +75,8 @@ Public Class GraficoFsSpostRelativi
             End If
         Next k
         DeltaVX = FosFin - FosIniz
+        ' One phase, or equal factors, leave no spread: 1 keeps the scale finite.
+        If DeltaVX = 0 Then DeltaVX = 1
 
         'Traccio Assi
         startingPoint.X = Xlim
@@ -174,10 +176,11 @@ Public Class GraficoFsSpostRelativi
         Num = MaxDispl(1) * 1000
         FattGr = 1
         ' FattGr grows tenfold until the first-phase value in thousandths is at least 1 in
-        ' magnitude. Example: 0.0004 gives 0.4, then FattGr 10 gives Limite 4.
+        ' magnitude; a zero MaxDispl0 leaves it at 1. Example: 0.0004 gives 0.4, then FattGr 10
+        ' gives Limite 4.
         Do
             Perc = Int(MaxDispl0 * 1000 * FattGr)
-            If Perc = 0 Then
+            If Perc = 0 And MaxDispl0 <> 0 Then
                 FattGr = FattGr * 10
             Else
                 Exit Do
@@ -196,8 +199,10 @@ Public Class GraficoFsSpostRelativi
             End If
         Loop
         LimiteUlt = Perc + 1
+        ' Both back in thousandths: 0.4 and 12.1 in the example.
+        Limite = Limite / FattGr : LimiteUlt = LimiteUlt / FattGr
 
-        ' Example: (121 - 4) / 1000 = 0.117. This span fills 95% of DeltaY.
+        ' Example: (12.1 - 0.4) / 1000 = 0.0117. This span fills 95% of DeltaY.
         DeltaSpost = (LimiteUlt - Limite) / 1000
         DeltaYScala = 0.95 * DeltaY
         DeltaVY = DeltaYScala / DeltaSpost
