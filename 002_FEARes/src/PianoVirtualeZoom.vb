@@ -51,8 +51,8 @@ Public Class PianoVirtualeZoom
                     If Y2M < Y1M Then t = Y2M : Y2M = Y1M : Y1M = t
                     AltezzaFinestra = Math.Abs(Y2M - Y1M)
                     LarghezzaFinestra = Math.Abs(X2M - X1M)
-                    XCentroFin = (X1M + X1M) / 2
-                    YCentroFin = (Y1M + Y1M) / 2
+                    XCentroFin = (X1M + X2M) / 2
+                    YCentroFin = (Y1M + Y2M) / 2
                     PrimoClick = 0
                     If LavoroMouse = "ZOOMFINESTRA" Then ZOOMATA()
                 End If
