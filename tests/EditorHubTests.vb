@@ -59,6 +59,19 @@ Public Class EditorHubTests
         GetType(PianoVirtualeZoom).GetMethod("PianoVirtualeZoom_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Piano, {Piano, EventArgs.Empty})
     End Sub
 
+    ' Add Mesh on a model with no points yet: a click on the overlay picks no corner.
+    <Fact>
+    Public Sub I5_MeshPickOnAnEmptyModelPicksNothing()
+        Finestra.Show()
+        Assert.Equal(0, NrPunti)
+        Finestra.AddToolStripMenuItem.PerformClick()
+        Forme.AddForm.GridButton.PerformClick()
+        Forme.AddGridForm.ButtonContinua.PerformClick()
+        ClicSu(5, 5)
+        Assert.Equal(0, Nr4Pti)
+        Assert.Empty(Errori)
+    End Sub
+
     ' Each tool ended as the user ends it: the picking overlay left through its Action menu, the
     ' tool forms by their own buttons.
     <Fact>

@@ -356,9 +356,9 @@ UsciFuori4:
                     Exit For
                 End If
             Next
-            ' The box doubles until some point falls inside it (0.025, 0.05, 0.1, ...), so at
-            ' least one point must exist.
-            If Punto = 0 Then DistMax = 2 * DistMax Else Exit Do
+            ' The box doubles until some point falls inside it (0.025, 0.05, 0.1, ...); with no
+            ' points, Punto stays 0.
+            If Punto = 0 And NrPunti > 0 Then DistMax = 2 * DistMax Else Exit Do
         Loop
 
         If NrPunti = 1 Then Punto = 1

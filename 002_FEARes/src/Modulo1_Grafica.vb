@@ -186,8 +186,8 @@ loopa:
             End If
         Next
         ' The tolerance doubles on every miss (0.0125, 0.025, 0.05, ...), so the click snaps to
-        ' the first node reached as the square grows.
-        If Punto = 0 Then
+        ' the first node reached as the square grows. With no nodes, Punto stays 0.
+        If Punto = 0 And NrPunti > 0 Then
             DeltaIn = 2 * DeltaIn
             GoTo loopa
         End If
