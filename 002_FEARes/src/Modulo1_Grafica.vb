@@ -343,6 +343,7 @@ loopa:
                 PointArray = ppArray
                 gr.DrawPolygon(C, PointArray)
                 gr.FillPolygon(brush, PointArray, FillMode.Winding)
+                C.Dispose()
 
             End If
 
@@ -754,7 +755,6 @@ fine1:
         Pto.X = Xpto
         Pto.Y = YPto
         CoordDaSlopeADis(Xpto, YPto, Pto.X, Pto.Y)
-        Colore = Color.White
         Using p As New Pen(Colore, 2)
             gr.DrawRectangle(p, Pto.X - 1, Pto.Y - 1, 2, 2)
         End Using

@@ -18,8 +18,10 @@ Public Class ScalaSpostamenti
 
     Private Sub Accetta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Accetta.Click
 
-        ' Val reads only a leading number, so text without one sets the factor to 0.
-        FattScalaSpost = Val(Me.ScalaText.Text)
+        ' Val reads only a leading number, with a comma taken as the decimal point; text without
+        ' a positive number keeps the factor and warns.
+        If Val(Replace(Me.ScalaText.Text, ",", ".")) <= 0 Then MsgBox("WARNING - The scaling factor must be a positive number!", vbOKOnly) : Exit Sub
+        FattScalaSpost = Val(Replace(Me.ScalaText.Text, ",", "."))
     End Sub
 
     Private Sub ResetButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ResetButton.Click
