@@ -186,8 +186,8 @@ loopa:
             End If
         Next
         ' The tolerance doubles on every miss (0.0125, 0.025, 0.05, ...), so the click snaps to
-        ' the first node reached as the square grows.
-        If Punto = 0 Then
+        ' the first node reached as the square grows. With no nodes, Punto stays 0.
+        If Punto = 0 And NrPunti > 0 Then
             DeltaIn = 2 * DeltaIn
             GoTo loopa
         End If
@@ -343,6 +343,7 @@ loopa:
                 PointArray = ppArray
                 gr.DrawPolygon(C, PointArray)
                 gr.FillPolygon(brush, PointArray, FillMode.Winding)
+                C.Dispose()
 
             End If
 
@@ -754,7 +755,6 @@ fine1:
         Pto.X = Xpto
         Pto.Y = YPto
         CoordDaSlopeADis(Xpto, YPto, Pto.X, Pto.Y)
-        Colore = Color.White
         Using p As New Pen(Colore, 2)
             gr.DrawRectangle(p, Pto.X - 1, Pto.Y - 1, 2, 2)
         End Using
