@@ -45,8 +45,9 @@ Module ModuloGradienteColori
 
    Sub DisegnaPtoEllisse(ByVal gr As Graphics, ByVal P1 As Point, ByVal Lel As Integer, ByVal HEl As Integer, ByVal Colore As Color)
       Dim apennellop As Brush
-      apennellop = Brushes.Red
+      apennellop = New SolidBrush(Colore)
       gr.FillEllipse(apennellop, P1.X, P1.Y, Lel, HEl)
+      apennellop.Dispose()
 
 
       Using apennello = New Pen(Color.Black, 1)
