@@ -334,6 +334,26 @@ Public Class EditorTests
         Assert.Equal({"NO_Elements_With_External_Surcharge", "NO_Seismic_Actions", SLAN, "DATA_END", SLAN}, L.Skip(L.Length - 5))
     End Sub
 
+    ' Check Mesh after deleting the two neighbours of DRY_SLOPE's first or last element: that
+    ' element, left on its own, is dropped and the other 21 are prepared.
+    <Theory>
+    <InlineData(2, 5)>
+    <InlineData(20, 23)>
+    Public Sub I13_CheckMeshDropsAnIsolatedElement(Vicino1 As Integer, Vicino2 As Integer)
+        Avvia()
+        ApriCampione("DRY_SLOPE.FEM")
+        Finestra.DeleteToolStripMenuItem.PerformClick()
+        ElSegnato(Vicino1) = -1 : ElSegnato(Vicino2) = -1
+        Forme.SicuroForm.Visible = True
+        Forme.SicuroForm.YESButton.PerformClick()
+        Using Guardia As New GuardiaDialoghi()
+            Finestra.CheckMeshToolStripMenuItem.PerformClick()
+            Assert.Empty(Guardia.Visti)
+        End Using
+        Dim L = File.ReadAllLines("0FEM.FEA")
+        Assert.Equal({" 21", " 84"}, {Dopo(L, "Nr_Of_Elements"), Dopo(L, "Nr_Of_Nodes")})
+    End Sub
+
     <Fact>
     Public Sub I14_RunStartsTheSolver()
         ProgrammaFinto(Cartella, "DSlopeCppSolver.exe")

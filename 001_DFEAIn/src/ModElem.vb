@@ -1554,7 +1554,7 @@ ProssimoElemento:
 ' An element with no neighbour on any of its four sides is removed.
 CercaIsolato:
         i = i + 1
-        If i >= NrElem Then GoTo FineTogli
+        If i > NrElem Then GoTo FineTogli
         CercaElProxSx(i, ElemPunto)
         If ElemPunto <> 0 Then GoTo CercaIsolato
         CercaElProxSup(i, ElemPunto)
@@ -1564,7 +1564,7 @@ CercaIsolato:
         CercaElProxInf(i, ElemPunto)
         If ElemPunto <> 0 Then GoTo CercaIsolato
         TogliElemento(i)
-        ElTolti = ElTolti + 1
+        NrElem = NrElem - 1
         GoTo ProssimoElemento
 
 FineTogli:

@@ -144,7 +144,7 @@ Module ModuloLavoro
 
 821:
         n1 = n1 + 1
-        If n1 >= NrElem Then GoTo 822
+        If n1 > NrElem Then GoTo 822
 
         CercaElProxSx(n1, Cnt2)
 
@@ -170,7 +170,7 @@ Module ModuloLavoro
 
 820:
         TogliElemento(n1)
-        NrPuntiTolti = NrPuntiTolti + 1
+        NrElem = NrElem - 1
 
         ' After an isolated element is removed, the empty-element scan resumes after n1, the
         ' overlap stage runs again, and the isolated scan then restarts from the first element.
