@@ -59,6 +59,45 @@ Public Class EditorHubTests
         GetType(PianoVirtualeZoom).GetMethod("PianoVirtualeZoom_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Piano, {Piano, EventArgs.Empty})
     End Sub
 
+    ' Build Triangle(s) on element El along the diagonal from node 1 (Dal1) or node 3, as a
+    ' double-click on it leaves it.
+    Private Sub Triangoli(El As Integer, Dal1 As Boolean)
+        Finestra.AddToolStripMenuItem.PerformClick()
+        Forme.AddForm.BuildTriangleButton.PerformClick()
+        If Dal1 Then Forme.Elem2Triangoli.RadioTriangolo2.PerformClick() Else Forme.Elem2Triangoli.RadioTriangolo3.PerformClick()
+        ElemInAnalisi = El
+        ElSegnato(El) = -1
+        Forme.Elem2Triangoli.Button1.PerformClick()
+    End Sub
+
+    ' More Rows/Cols: Divide! on element El's column (Vert) or row, as a double-click on it leaves it.
+    Private Sub Dividi(El As Integer, Vert As Boolean)
+        Finestra.AddToolStripMenuItem.PerformClick()
+        Forme.AddForm.ButtonDividi.PerformClick()
+        ElementoSegnato = El
+        If Vert Then Forme.FormMoreRowCols.RadioVert.PerformClick() Else Forme.FormMoreRowCols.RadioOrizz.PerformClick()
+        Forme.FormMoreRowCols.ButtonVedi.PerformClick()
+        Forme.FormMoreRowCols.ButtonRidefinisci.PerformClick()
+        Forme.FormMoreRowCols.ButtonChiudi.PerformClick()
+    End Sub
+
+    ' Edit > Delete on elements Els, as a box around them and Yes leave it.
+    Private Sub Cancella(ParamArray Els() As Integer)
+        Finestra.DeleteToolStripMenuItem.PerformClick()
+        For Each El In Els
+            ElSegnato(El) = -1
+        Next
+        Forme.SicuroForm.Visible = True
+        Forme.SicuroForm.YESButton.PerformClick()
+    End Sub
+
+    ' Check Mesh gives Quanti nodes, each at its own point: a node that elements share has one number.
+    Private Sub NodiDistinti(Quanti As Integer)
+        Dim Punti = Nodi(Controlla()).Select(Function(N) String.Join(" ", N.Split(" "c).Take(2))).ToList()
+        Assert.Equal(Quanti, Punti.Count)
+        Assert.Equal(Quanti, Punti.Distinct().Count())
+    End Sub
+
     ' Each tool ended as the user ends it: the picking overlay left through its Action menu, the
     ' tool forms by their own buttons.
     <Fact>
@@ -198,6 +237,37 @@ Public Class EditorHubTests
         Dim Righe = Controlla()
         Assert.Equal({" 25", " 96"}, {Dopo(Righe, "Nr_Of_Elements"), Dopo(Righe, "Nr_Of_Nodes")})
         Assert.Contains("12.5 8.5 1 1", Nodi(Righe))
+    End Sub
+
+    ' Triangles at the foot of a shorter first column: the second column's two lower elements,
+    ' with nothing on their left, are numbered from their own side.
+    <Fact>
+    Public Sub I5_BuildTrianglesAboveTheFootOfTheNextColumn()
+        Aggiungi("DRY_SLOPE.FEM")
+        Triangoli(2, True)
+        Cancella(4, 5)
+        NodiDistinti(90)
+    End Sub
+
+    ' Triangles at the foot of the column that Divide! adds (elements 25 to 28, third from the
+    ' left): the fourth column's middle line starts after their diagonal.
+    <Fact>
+    Public Sub I5_BuildTrianglesAtTheFootOfADividedColumn()
+        Aggiungi("DRY_SLOPE.FEM")
+        Dividi(5, True)
+        Triangoli(28, False)
+        NodiDistinti(110)
+    End Sub
+
+    ' Triangles in the first column under a row that Divide! adds there (element 25, numbered out
+    ' of order), with nothing right of the element below them.
+    <Fact>
+    Public Sub I5_BuildTrianglesUnderADividedRow()
+        Aggiungi("DRY_SLOPE.FEM")
+        Dividi(2, False)
+        Triangoli(3, False)
+        Cancella(9)
+        NodiDistinti(115)
     End Sub
 
     ' More Rows/Cols: Divide! on the column of element 5 (four elements) doubles it.

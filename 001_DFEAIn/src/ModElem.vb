@@ -550,8 +550,8 @@ FINE:
 
     End Sub
     ''' <summary>
-    ''' Same search as CercaElProxSup, but over NewElem. TipoEl is indexed with the NewElem position
-    ''' El0.
+    ''' Same search as CercaElProxSup, but over NewElem. El0 is a NewElem position, so its type is
+    ''' read through CORRISPONDENZE, as TipoEl still follows the old numbering.
     ''' </summary>
     Public Sub CercaNEWElProxSup(ByVal El0, ByRef SupEl0)
         Dim Pto0 As Integer
@@ -559,7 +559,7 @@ FINE:
 
         SupEl0 = 0
 
-        If TipoEl(El0) = 0 Then
+        If TipoEl(CORRISPONDENZE(El0)) = 0 Then
             Pto0 = NewElem(El0, 4)
             For ElemProx = 1 To NrElem
                 If Pto0 = NewElem(ElemProx, 8) Then
@@ -568,7 +568,7 @@ FINE:
                 End If
             Next ElemProx
         End If
-        If TipoEl(El0) = 1 Then
+        If TipoEl(CORRISPONDENZE(El0)) = 1 Then
             Pto0 = NewElem(El0, 4)
             For ElemProx = 1 To NrElem
                 If Pto0 = NewElem(ElemProx, 8) Then
@@ -577,7 +577,7 @@ FINE:
                 End If
             Next ElemProx
         End If
-        If TipoEl(El0) = 2 Then
+        If TipoEl(CORRISPONDENZE(El0)) = 2 Then
             Pto0 = NewElem(El0, 4)
             For ElemProx = 1 To NrElem
                 If Pto0 = NewElem(ElemProx, 6) Then
@@ -586,7 +586,7 @@ FINE:
                 End If
             Next ElemProx
         End If
-        If TipoEl(El0) = 3 Then
+        If TipoEl(CORRISPONDENZE(El0)) = 3 Then
             Pto0 = NewElem(El0, 4)
             For ElemProx = 1 To NrElem
                 If Pto0 = NewElem(ElemProx, 8) Then
@@ -595,7 +595,7 @@ FINE:
                 End If
             Next ElemProx
         End If
-        If TipoEl(El0) = 4 Then
+        If TipoEl(CORRISPONDENZE(El0)) = 4 Then
             Pto0 = NewElem(El0, 6)
             For ElemProx = 1 To NrElem
                 If Pto0 = NewElem(ElemProx, 8) Then
@@ -1002,7 +1002,7 @@ NewElem1:
         NewBBn = 0
         Crt = Crt + 1
         CercaNEWElProxSup(Crt, NuovElemSup)
-        TipoElemSup = TipoEl(NuovElemSup)
+        TipoElemSup = TipoEl(CORRISPONDENZE(NuovElemSup))
         If TipoElemSup = 4 Then NewBBn = 3
 
         If Crt > NRElementiColonna(Col) Then GoTo Elemconpendenza1
@@ -1133,6 +1133,8 @@ Elemconpendenza1:
 StartOrganizzaAltraCol:
         MezzoSpezzVert = 0
         TipoElemSxSup = 0
+        ElemSxSup = 0
+        ElemSxSup2 = 0
         Crt = Crt + 1
         ElCorr = CORRISPONDENZE(Crt)
         CercaElProxSx(ElCorr, ElemSx)
@@ -1321,7 +1323,7 @@ FineOrdinaLatoSx:
         End If
         NrElem = NrElem
         Crt = FirstElem(Col1) - 1
-        If TipoEl(CORRISPONDENZE(LastElem(Col1 - 1))) = 4 Then NewPtoCont = NewPtoCont + 3
+        If TipoEl(LastElem(Col1 - 1)) = 4 Then NewPtoCont = NewPtoCont + 3
 NewRret1:
         Crt = Crt + 1
         If Crt > NrElem Then GoTo ElemRettangDx

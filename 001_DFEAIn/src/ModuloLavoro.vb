@@ -593,6 +593,8 @@ Module ModuloLavoro
 35:
         Incremento = 0
         TipoPuntoSup = 0
+        PuntoSup2 = 0
+        PuntoSup3 = 0
         j = j + 1
         Cn1 = CORRISPONDENZE(j)
 
@@ -890,7 +892,7 @@ Module ModuloLavoro
 
 
         'NEL CASO DI ELEMENTO PRECEDENTE TIPO 4 AGGIUNGI 3
-        If TipoEl(CORRISPONDENZE(LastElem(ColonnaAttuale - 1))) = 4 Then
+        If TipoEl(LastElem(ColonnaAttuale - 1)) = 4 Then
             NumeroPunto = NumeroPunto + 3
         End If
 
