@@ -2330,6 +2330,9 @@ EvitelEl:
                 Next C1
                 STEERING(Ii1, 2 * iii - 1) = 2 * kkk - C0 - 1
                 STEERING(Ii1, 2 * iii) = 2 * kkk - C0
+                ' The x equation comes before kkk's own y, so a y restraint on kkk must not lower it.
+                ' Example: node 1 free and node 2 restrained in y only give node 2 x equation 3.
+                If LIBERTA(kkk, 2) = 0 Then STEERING(Ii1, 2 * iii - 1) = 2 * kkk - C0
                 ' A restrained direction on kkk has already lowered C0, so its formula value would
                 ' repeat a neighbour's number. Zeroing it keeps that direction out of the system.
                 ' Example: node 1 free and node 2 restrained in x give node 2 an x value of 2, the
