@@ -262,7 +262,7 @@ FineUnitaElementare2:
     ''' <summary>
     ''' Starts at the middle element and moves down and left until neither step is possible. It then
     ''' climbs up, dropping back into the down-and-left walk whenever a left neighbour appears. Type
-    ''' 2 elements skip the left step. With one element the start index is 0.
+    ''' 2 elements skip the left step. With one element the start is element 1.
     ''' </summary>
     Public Sub CercaPrimoEl(ByRef PrimoElemento)
 
@@ -271,7 +271,7 @@ FineUnitaElementare2:
         Dim ElemSup As Integer
         Dim ElemSx As Integer
 
-        El0 = Int(NrElem / 2)
+        El0 = Int((NrElem + 1) / 2)
 
 StartElInf:
         CercaElProxInf(El0, ElemInf)
@@ -1465,7 +1465,7 @@ FineColonna:
 
         LavoroMouse = LavoroMouse
 
-        ' This is set before the error handler is armed, so it stays "SI" even when the
+        ' This is set before the error handler is armed; NoOrganize sets it back to "NO" when the
         ' organisation below stops on an error.
         CalcoloPronto = "SI"
         FEAInput.RunFEAToolStripMenuItem.Enabled = True
@@ -1732,6 +1732,8 @@ StartRoPu:
         GoTo ExitOrganize
 NoOrganize:
 
+        CalcoloPronto = "NO"
+        FEAInput.RunFEAToolStripMenuItem.Enabled = False
         MsgBox("Mesh Error - Unable prepare data. Control input, try UNDO and resume")
 ExitOrganize:
         If LavoroMouse = "CHCKSLOPE" Then
