@@ -265,7 +265,7 @@ FineUnitaElementare2:
     ''' <summary>
     ''' Starts at the middle element and moves down and left until neither step is possible. It then
     ''' climbs up, dropping back into the down-and-left walk whenever a left neighbour appears. Type
-    ''' 2 elements skip the left step. With one element the start index is 0.
+    ''' 2 elements skip the left step. With one element the start is element 1.
     ''' </summary>
     Public Sub CercaPrimoEl(ByRef PrimoElemento)
 
@@ -274,7 +274,7 @@ FineUnitaElementare2:
         Dim ElemSup As Integer
         Dim ElemSx As Integer
 
-        El0 = Int(NrElem / 2)
+        El0 = Int((NrElem + 1) / 2)
 
 StartElInf:
         CercaElProxInf(El0, ElemInf)
@@ -553,8 +553,8 @@ FINE:
 
     End Sub
     ''' <summary>
-    ''' Same search as CercaElProxSup, but over NewElem. TipoEl is indexed with the NewElem position
-    ''' El0.
+    ''' Same search as CercaElProxSup, but over NewElem. El0 is a NewElem position, so its type is
+    ''' read through CORRISPONDENZE, as TipoEl still follows the old numbering.
     ''' </summary>
     Public Sub CercaNEWElProxSup(ByVal El0, ByRef SupEl0)
         Dim Pto0 As Integer
@@ -562,7 +562,7 @@ FINE:
 
         SupEl0 = 0
 
-        If TipoEl(El0) = 0 Then
+        If TipoEl(CORRISPONDENZE(El0)) = 0 Then
             Pto0 = NewElem(El0, 4)
             For ElemProx = 1 To NrElem
                 If Pto0 = NewElem(ElemProx, 8) Then
@@ -571,7 +571,7 @@ FINE:
                 End If
             Next ElemProx
         End If
-        If TipoEl(El0) = 1 Then
+        If TipoEl(CORRISPONDENZE(El0)) = 1 Then
             Pto0 = NewElem(El0, 4)
             For ElemProx = 1 To NrElem
                 If Pto0 = NewElem(ElemProx, 8) Then
@@ -580,7 +580,7 @@ FINE:
                 End If
             Next ElemProx
         End If
-        If TipoEl(El0) = 2 Then
+        If TipoEl(CORRISPONDENZE(El0)) = 2 Then
             Pto0 = NewElem(El0, 4)
             For ElemProx = 1 To NrElem
                 If Pto0 = NewElem(ElemProx, 6) Then
@@ -589,7 +589,7 @@ FINE:
                 End If
             Next ElemProx
         End If
-        If TipoEl(El0) = 3 Then
+        If TipoEl(CORRISPONDENZE(El0)) = 3 Then
             Pto0 = NewElem(El0, 4)
             For ElemProx = 1 To NrElem
                 If Pto0 = NewElem(ElemProx, 8) Then
@@ -598,7 +598,7 @@ FINE:
                 End If
             Next ElemProx
         End If
-        If TipoEl(El0) = 4 Then
+        If TipoEl(CORRISPONDENZE(El0)) = 4 Then
             Pto0 = NewElem(El0, 6)
             For ElemProx = 1 To NrElem
                 If Pto0 = NewElem(ElemProx, 8) Then
@@ -1005,7 +1005,7 @@ NewElem1:
         NewBBn = 0
         Crt = Crt + 1
         CercaNEWElProxSup(Crt, NuovElemSup)
-        TipoElemSup = TipoEl(NuovElemSup)
+        TipoElemSup = TipoEl(CORRISPONDENZE(NuovElemSup))
         If TipoElemSup = 4 Then NewBBn = 3
 
         If Crt > NRElementiColonna(Col) Then GoTo Elemconpendenza1
@@ -1136,6 +1136,8 @@ Elemconpendenza1:
 StartOrganizzaAltraCol:
         MezzoSpezzVert = 0
         TipoElemSxSup = 0
+        ElemSxSup = 0
+        ElemSxSup2 = 0
         Crt = Crt + 1
         ElCorr = CORRISPONDENZE(Crt)
         CercaElProxSx(ElCorr, ElemSx)
@@ -1324,7 +1326,7 @@ FineOrdinaLatoSx:
         End If
         NrElem = NrElem
         Crt = FirstElem(Col1) - 1
-        If TipoEl(CORRISPONDENZE(LastElem(Col1 - 1))) = 4 Then NewPtoCont = NewPtoCont + 3
+        If TipoEl(LastElem(Col1 - 1)) = 4 Then NewPtoCont = NewPtoCont + 3
 NewRret1:
         Crt = Crt + 1
         If Crt > NrElem Then GoTo ElemRettangDx
@@ -1466,7 +1468,7 @@ FineColonna:
 
         LavoroMouse = LavoroMouse
 
-        ' This is set before the error handler is armed, so it stays "SI" even when the
+        ' This is set before the error handler is armed; NoOrganize sets it back to "NO" when the
         ' organisation below stops on an error.
         CalcoloPronto = "SI"
         FEAInput.RunFEAToolStripMenuItem.Enabled = True
@@ -1557,7 +1559,7 @@ ProssimoElemento:
 ' An element with no neighbour on any of its four sides is removed.
 CercaIsolato:
         i = i + 1
-        If i >= NrElem Then GoTo FineTogli
+        If i > NrElem Then GoTo FineTogli
         CercaElProxSx(i, ElemPunto)
         If ElemPunto <> 0 Then GoTo CercaIsolato
         CercaElProxSup(i, ElemPunto)
@@ -1567,7 +1569,7 @@ CercaIsolato:
         CercaElProxInf(i, ElemPunto)
         If ElemPunto <> 0 Then GoTo CercaIsolato
         TogliElemento(i)
-        ElTolti = ElTolti + 1
+        NrElem = NrElem - 1
         GoTo ProssimoElemento
 
 FineTogli:
@@ -1733,6 +1735,8 @@ StartRoPu:
         GoTo ExitOrganize
 NoOrganize:
 
+        CalcoloPronto = "NO"
+        FEAInput.RunFEAToolStripMenuItem.Enabled = False
         MsgBox("Mesh Error - Unable prepare data. Control input, try UNDO and resume")
 ExitOrganize:
         If LavoroMouse = "CHCKSLOPE" Then
@@ -2331,6 +2335,9 @@ EvitelEl:
                 Next C1
                 STEERING(Ii1, 2 * iii - 1) = 2 * kkk - C0 - 1
                 STEERING(Ii1, 2 * iii) = 2 * kkk - C0
+                ' The x equation comes before kkk's own y, so a y restraint on kkk must not lower it.
+                ' Example: node 1 free and node 2 restrained in y only give node 2 x equation 3.
+                If LIBERTA(kkk, 2) = 0 Then STEERING(Ii1, 2 * iii - 1) = 2 * kkk - C0
                 ' A restrained direction on kkk has already lowered C0, so its formula value would
                 ' repeat a neighbour's number. Zeroing it keeps that direction out of the system.
                 ' Example: node 1 free and node 2 restrained in x give node 2 an x value of 2, the

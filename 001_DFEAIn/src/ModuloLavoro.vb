@@ -144,7 +144,7 @@ Module ModuloLavoro
 
 821:
         n1 = n1 + 1
-        If n1 >= NrElem Then GoTo 822
+        If n1 > NrElem Then GoTo 822
 
         CercaElProxSx(n1, Cnt2)
 
@@ -170,7 +170,7 @@ Module ModuloLavoro
 
 820:
         TogliElemento(n1)
-        NrPuntiTolti = NrPuntiTolti + 1
+        NrElem = NrElem - 1
 
         ' After an isolated element is removed, the empty-element scan resumes after n1, the
         ' overlap stage runs again, and the isolated scan then restarts from the first element.
@@ -593,6 +593,8 @@ Module ModuloLavoro
 35:
         Incremento = 0
         TipoPuntoSup = 0
+        PuntoSup2 = 0
+        PuntoSup3 = 0
         j = j + 1
         Cn1 = CORRISPONDENZE(j)
 
@@ -890,7 +892,7 @@ Module ModuloLavoro
 
 
         'NEL CASO DI ELEMENTO PRECEDENTE TIPO 4 AGGIUNGI 3
-        If TipoEl(CORRISPONDENZE(LastElem(ColonnaAttuale - 1))) = 4 Then
+        If TipoEl(LastElem(ColonnaAttuale - 1)) = 4 Then
             NumeroPunto = NumeroPunto + 3
         End If
 
