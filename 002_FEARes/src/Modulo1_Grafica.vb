@@ -108,9 +108,9 @@ Module Modulo1_Grafica
         If FattScalaY < FattScalaX Then FattScalaDis = FattScalaY
         FattScalaDis = FattScalaDis / FattMagnify 'Forma + stretta
 
-        XCenter = AltezzaDis / 2
+        XCenter = LarghezzaDis / 2
 
-        YCenter = LarghezzaDis / 2
+        YCenter = AltezzaDis / 2
 
         LarghezzaPendio = XMaxPendio - XMinPendio
         AltezzaPendio = YMaxPendio - YMinPendio

@@ -124,7 +124,7 @@ FineClick:
         P2.X = LarghezzaDis : P2.Y = AltezzaDis
 
         If NrPunti = 1 Then
-            CoordDaDisASlope(AltezzaDis / 2, LarghezzaDis / 2, P1.X, P1.Y)
+            CoordDaDisASlope(LarghezzaDis / 2, AltezzaDis / 2, P1.X, P1.Y)
         Else
             Colori = Color.Black
             If LavoroMouse = "CHCKSLOPE" Then LavoroMouse = " "
