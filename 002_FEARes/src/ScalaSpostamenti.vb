@@ -20,8 +20,9 @@ Public Class ScalaSpostamenti
 
         ' Val reads only a leading number, with a comma taken as the decimal point; text without
         ' a positive number keeps the factor and warns.
-        If Val(Replace(Me.ScalaText.Text, ",", ".")) <= 0 Then MsgBox("WARNING - The scaling factor must be a positive number!", vbOKOnly) : Exit Sub
-        FattScalaSpost = Val(Replace(Me.ScalaText.Text, ",", "."))
+        Dim Fattore As Double = Val(Replace(Me.ScalaText.Text, ",", "."))
+        If Fattore <= 0 Then MsgBox("WARNING - The scaling factor must be a positive number!", vbOKOnly) : Exit Sub
+        FattScalaSpost = Fattore
     End Sub
 
     Private Sub ResetButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ResetButton.Click
