@@ -26,7 +26,7 @@ L0:
         SEEButton.Enabled = True
         HIDEButton.Enabled = True
         CONFIRMButton.Enabled = True
-        Shell("DFeaIn.exe", 1)
+        Shell("DFeaIn.exe", AppWinStyle.NormalFocus)
 
     End Sub
 
@@ -52,12 +52,11 @@ L0:
         End If
         SalvaFileLegame()
         If OpzCalc <> "NASCONDI" Then
-            ' Style 1 opens a normal focused window; NASCONDI uses style 2, which is minimized
-            ' with focus, not a hidden window.
-            Shell("DSlopeCppSolver.exe", 1)
+            Shell("DSlopeCppSolver.exe", AppWinStyle.NormalFocus)
         End If
+        ' NASCONDI opens the solver minimized with focus, not as a hidden window.
         If OpzCalc = "NASCONDI" Then
-            Shell("DSlopeCppSolver.exe", 2)
+            Shell("DSlopeCppSolver.exe", AppWinStyle.MinimizedFocus)
         End If
         ' Shell returns without waiting, so output options unlock as soon as the solver starts.
         ButtonRslts.Enabled = True
@@ -88,7 +87,7 @@ L0:
             OpzOut = "GRAFICOFSCICLI"
         End If
         SalvaFileLegame()
-        Shell("Fea_Res.exe", 1)
+        Shell("Fea_Res.exe", AppWinStyle.NormalFocus)
 
     End Sub
 
