@@ -78,7 +78,6 @@ Module ModuloSupporto
     ''' </summary>
     Public Sub SalvaFileLegame()
         Dim Linea As String, NumFile As Integer
-        Dim Dato As String
         Linea = "----------------------------------------------------------------------------------"
 
 
@@ -89,13 +88,10 @@ Module ModuloSupporto
         PrintLine(NumFile, Linea)
 
         ' Third line of the file is a fixed tag, which the reader skips without checking.
-        Dato = "File_Bond"
+        PrintLine(NumFile, "File_Bond")
 
         'Path file fondazione
-        PrintLine(NumFile, Dato)
-
-        Dato = FileAperto
-        PrintLine(NumFile, Dato)
+        PrintLine(NumFile, FileAperto)
 
         PrintLine(NumFile, Linea)
         PrintLine(NumFile, Linea)
@@ -104,8 +100,7 @@ Module ModuloSupporto
         PrintLine(NumFile, Linea)
 
         'ultima opzione di input utilizzata
-        Dato = OpzInput
-        PrintLine(NumFile, Dato)
+        PrintLine(NumFile, OpzInput)
         'Fine file input
 
         PrintLine(NumFile, Linea)
@@ -116,8 +111,7 @@ Module ModuloSupporto
 
 
         'ultima opzione di calcolo utilizzata
-        Dato = OpzCalc
-        PrintLine(NumFile, Dato)
+        PrintLine(NumFile, OpzCalc)
         'Fine file calcolo
 
         PrintLine(NumFile, Linea)
@@ -127,8 +121,7 @@ Module ModuloSupporto
         PrintLine(NumFile, Linea)
 
         'ultima opzione di output utilizzata
-        Dato = OpzOut
-        PrintLine(NumFile, Dato)
+        PrintLine(NumFile, OpzOut)
         'Fine file output
 
         PrintLine(NumFile, Linea)
