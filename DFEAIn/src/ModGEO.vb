@@ -19,12 +19,12 @@ Module ModGEO
 
     Public Sub HOEKBROWNCrit(ByVal SciH, ByVal miH, ByVal GSIH, ByVal DH, ByVal GammaXH, ByRef PhiH, ByRef CoeH, ByRef EYH)
         Dim s, a, b, c, d As Single
-        Dim Val99 As Double
+        Dim Valore As Double
         TipoLavoro = "SLOPE"
 
         'EYH
-        Val99 = (1 - DH / 2) * Math.Pow(10, (GSIH - 10) / 40)
-        EYH = Val99
+        Valore = (1 - DH / 2) * Math.Pow(10, (GSIH - 10) / 40)
+        EYH = Valore
         If SciH < 100000 Then
             EYH = EYH * Math.Sqrt(SciH / 100000)
         End If
@@ -37,55 +37,55 @@ Module ModGEO
         ' DH must stay below 2, or the divisor 28 - 14 * DH on the next line is zero or negative;
         ' 9 - 3 * DH is then positive too.
         s = Math.Exp((GSIH - 100) / (9 - 3 * DH))
-        Val99 = Math.Exp((GSIH - 100) / (28 - 14 * DH))
-        c = miH * Val99
+        Valore = Math.Exp((GSIH - 100) / (28 - 14 * DH))
+        c = miH * Valore
 
-        Val99 = (c / 4 + s) ^ (a - 1)
-        Val99 = Val99 * (c + 4 * s - a * (c - 8 * s))
-        Val99 = Val99 / (2 * (1 + a) * (2 + a))
+        Valore = (c / 4 + s) ^ (a - 1)
+        Valore = Valore * (c + 4 * s - a * (c - 8 * s))
+        Valore = Valore / (2 * (1 + a) * (2 + a))
 
-        Dim SigmaHB As Single = (SciH * Val99)
+        Dim SigmaHB As Single = (SciH * Valore)
         Dim sigBarr As Single
         If TipoLavoro = "SLOPE" Then
             ' GammaXH must be non-zero. TipoLavoro is set to SLOPE above, so this branch sets
             ' sigBarr.
-            Val99 = Math.Pow(SigmaHB / GammaXH, -0.91)
-            sigBarr = 0.72 * SigmaHB * Val99
+            Valore = Math.Pow(SigmaHB / GammaXH, -0.91)
+            sigBarr = 0.72 * SigmaHB * Valore
         End If
         If TipoLavoro = "TUNNEL" Then
-            Val99 = Math.Pow(SigmaHB / GammaXH, -0.94)
-            sigBarr = 0.47 * SigmaHB * Val99
+            Valore = Math.Pow(SigmaHB / GammaXH, -0.94)
+            sigBarr = 0.47 * SigmaHB * Valore
         End If
         Dim xH As Single = sigBarr / SciH
 
-        Val99 = s + (c * xH)
-        Val99 = 6 * a * c * Val99 ^ (a - 1)
-        b = 2 * (1 + a) * (2 + a) + Val99
+        Valore = s + (c * xH)
+        Valore = 6 * a * c * Valore ^ (a - 1)
+        b = 2 * (1 + a) * (2 + a) + Valore
 
-        Val99 = s + (c * xH)
-        Val99 = Val99 ^ (a - 1)
-        d = 6 * a * c * Val99
+        Valore = s + (c * xH)
+        Valore = Valore ^ (a - 1)
+        d = 6 * a * c * Valore
 
-        Val99 = d / b
+        Valore = d / b
         ' The angle is in radians. d / b stays below 1 because b is d plus a positive term.
-        PhiH = Math.Asin(Val99)
+        PhiH = Math.Asin(Valore)
 
-        Val99 = s + (c * xH)
-        Val99 = Val99 ^ (a - 1)
+        Valore = s + (c * xH)
+        Valore = Valore ^ (a - 1)
 
-        d = SciH * Val99
+        d = SciH * Valore
 
-        Val99 = (1 + 2 * a) * s + (1 - a) * c * xH
-        Val99 = Math.Abs(Val99)
-        d = d * Val99
+        Valore = (1 + 2 * a) * s + (1 - a) * c * xH
+        Valore = Math.Abs(Valore)
+        d = d * Valore
 
-        Val99 = s + (c * xH)
-        Val99 = Val99 ^ (a - 1)
-        Val99 = Val99 * 6 * a * c
-        Val99 = Val99 / ((1 + a) * (2 + a))
-        Val99 = 1 + Val99
-        Val99 = Val99 ^ 0.5
-        b = (1 + a) * (2 + a) * Val99
+        Valore = s + (c * xH)
+        Valore = Valore ^ (a - 1)
+        Valore = Valore * 6 * a * c
+        Valore = Valore / ((1 + a) * (2 + a))
+        Valore = 1 + Valore
+        Valore = Valore ^ 0.5
+        b = (1 + a) * (2 + a) * Valore
         CoeH = d / b
     End Sub
 
