@@ -1449,7 +1449,7 @@ FineColonna:
     Public Sub PreparaCalcoloFEM()
         Dim Rin As String
         Dim IwQ As Integer, Iq As Integer, ii As Integer, i As Integer, jk As Integer, K As Integer
-        Dim Dir As Integer, AnElem As Integer, NewPunto44 As Integer, TipoBis As Integer, k1 As Integer
+        Dim ElemDx As Integer, AnElem As Integer, ElemSup As Integer, ElemInf As Integer, k1 As Integer
         Dim ElemPunto As Integer, ElementoNumero As Integer, ProT As Integer, proxi As Integer
         Dim ElDoppio As Integer, NrTolti As Integer, ElTolti As Integer
 
@@ -1603,70 +1603,70 @@ StartColonna:
             ' Type 2 and 4 start elements are first climbed to the topmost element above them.
             If TipoEl(AnElem) = 2 Or TipoEl(AnElem) = 4 Then
                 Do
-                    CercaElProxSup(AnElem, NewPunto44)
-                    If NewPunto44 <> 0 Then AnElem = NewPunto44
-                    If NewPunto44 = 0 Then GoTo SuseguoOra
+                    CercaElProxSup(AnElem, ElemSup)
+                    If ElemSup <> 0 Then AnElem = ElemSup
+                    If ElemSup = 0 Then GoTo SuseguoOra
                 Loop
             End If
 SuseguoOra:
             ElementoNumero = AnElem
             For ii = 1 To NRElementiColonna(IwQ)
-                CercaElProxInf(AnElem, TipoBis)
-                k1 = TipoEl(TipoBis)
+                CercaElProxInf(AnElem, ElemInf)
+                k1 = TipoEl(ElemInf)
                 If k1 = 1 Or k1 = 4 Then
-                    AnElem = TipoBis
+                    AnElem = ElemInf
                 Else
-                    CercaElProxDx(TipoBis, Dir)
-                    If Dir <> 0 And TipoEl(TipoBis) <> 1 And TipoEl(TipoBis) <> 4 Then
-                        If Dir = 0 And TipoBis = 0 Then GoTo EEnd
-                        ElementoNumero = Dir
+                    CercaElProxDx(ElemInf, ElemDx)
+                    If ElemDx <> 0 And TipoEl(ElemInf) <> 1 And TipoEl(ElemInf) <> 4 Then
+                        If ElemDx = 0 And ElemInf = 0 Then GoTo EEnd
+                        ElementoNumero = ElemDx
                         NrTotColonne = NrTotColonne + 1
                         IwQ = IwQ + 1
                         GoTo StartColonna
                     End If
-                    CercaElProxSup(AnElem, NewPunto44)
-                    AnElem = NewPunto44
-                    CercaElProxDx(NewPunto44, Dir)
-                    If NewPunto44 <> 0 And Dir = 0 Then GoTo neeXT
-                    If NewPunto44 = 0 And Dir = 0 Then GoTo EEnd
-                    If Dir <> 0 And TipoEl(Dir) <> 3 And TipoEl(Dir) <> 2 Then
-                        ElementoNumero = Dir
+                    CercaElProxSup(AnElem, ElemSup)
+                    AnElem = ElemSup
+                    CercaElProxDx(ElemSup, ElemDx)
+                    If ElemSup <> 0 And ElemDx = 0 Then GoTo neeXT
+                    If ElemSup = 0 And ElemDx = 0 Then GoTo EEnd
+                    If ElemDx <> 0 And TipoEl(ElemDx) <> 3 And TipoEl(ElemDx) <> 2 Then
+                        ElementoNumero = ElemDx
                         NrTotColonne = NrTotColonne + 1
                         IwQ = IwQ + 1
                         GoTo StartColonna
                     End If
-                    If Dir = 0 And TipoBis = 0 Then GoTo EEnd
-                    If Dir <> 0 And TipoEl(TipoBis) = 1 And TipoEl(TipoBis) = 4 Then
-                        AnElem = TipoBis
-                        CercaElProxInf(AnElem, TipoBis)
-                        AnElem = TipoBis
+                    If ElemDx = 0 And ElemInf = 0 Then GoTo EEnd
+                    If ElemDx <> 0 And TipoEl(ElemInf) = 1 And TipoEl(ElemInf) = 4 Then
+                        AnElem = ElemInf
+                        CercaElProxInf(AnElem, ElemInf)
+                        AnElem = ElemInf
                     End If
 
-                    If Dir = 0 And TipoBis <> 0 Then GoTo neeXT
+                    If ElemDx = 0 And ElemInf <> 0 Then GoTo neeXT
                     GoTo StartColonna
 neeXT:
-                    CercaElProxSup(AnElem, NewPunto44)
-                    AnElem = NewPunto44
-                    CercaElProxDx(NewPunto44, Dir)
-                    If NewPunto44 <> 0 And Dir = 0 Then GoTo neeXT
-                    If Dir <> 0 And TipoEl(Dir) <> 2 And TipoEl(Dir) <> 3 Then
-                        ElementoNumero = Dir
+                    CercaElProxSup(AnElem, ElemSup)
+                    AnElem = ElemSup
+                    CercaElProxDx(ElemSup, ElemDx)
+                    If ElemSup <> 0 And ElemDx = 0 Then GoTo neeXT
+                    If ElemDx <> 0 And TipoEl(ElemDx) <> 2 And TipoEl(ElemDx) <> 3 Then
+                        ElementoNumero = ElemDx
                         NrTotColonne = NrTotColonne + 1
                         IwQ = IwQ + 1
                         GoTo StartColonna
                     End If
-                    AnElem = TipoBis
-                    CercaElProxInf(AnElem, TipoBis)
-                    AnElem = TipoBis
-                    CercaElProxDx(TipoBis, Dir)
-                    If TipoBis <> 0 And Dir = 0 Then GoTo neeXT
-                    If Dir <> 0 And TipoEl(Dir) <> 2 And TipoEl(Dir) <> 3 Then
-                        ElementoNumero = Dir
+                    AnElem = ElemInf
+                    CercaElProxInf(AnElem, ElemInf)
+                    AnElem = ElemInf
+                    CercaElProxDx(ElemInf, ElemDx)
+                    If ElemInf <> 0 And ElemDx = 0 Then GoTo neeXT
+                    If ElemDx <> 0 And TipoEl(ElemDx) <> 2 And TipoEl(ElemDx) <> 3 Then
+                        ElementoNumero = ElemDx
                         NrTotColonne = NrTotColonne + 1
                         IwQ = IwQ + 1
                         GoTo StartColonna
                     End If
-                    If TipoBis = 0 And Dir = 0 Then GoTo EEnd
+                    If ElemInf = 0 And ElemDx = 0 Then GoTo EEnd
                     GoTo StartColonna
                 End If
             Next ii
