@@ -1,7 +1,7 @@
 Module ModuloLavoro
     Public Sub RoutinePrepara()
 
-        Dim NrPuntiTolti As Integer
+        Dim NrElTolti As Integer
         Dim n1 As Integer, n2 As Integer
         Dim Cnt1 As Integer
         Dim Cnt2 As Integer
@@ -58,7 +58,7 @@ Module ModuloLavoro
         OldNrElem = NrElem
 
         '***COMINCIA DAL TOGLIERE EVENTUALI ELEMENTI A VUOTO
-        NrPuntiTolti = 0
+        NrElTolti = 0
 
 3003:   n1 = 0
         ' Cnt4 counts the elements removed in this pass. Any removal sends control back to reset
@@ -73,7 +73,7 @@ Module ModuloLavoro
             For CntVertice = 1 To 8
                 If ELEM(n1, CntVertice) = 0 Then
                     TogliElemento(n1)
-                    NrPuntiTolti = NrPuntiTolti + 1
+                    NrElTolti = NrElTolti + 1
                     Cnt4 = Cnt4 + 1
                     NrElem = NrElem - 1
                     GoTo 3001
@@ -89,8 +89,8 @@ Module ModuloLavoro
         '*****COMINCIA DAL TOGLIERE GLI ELEMENTI SOVRAPPOSTI
 
 3006:
-        NrPuntiTolti = 0
-        NrPuntiTolti = 0
+        NrElTolti = 0
+        NrElTolti = 0
 
         For Cnt1 = 1 To NrElem
 
@@ -119,12 +119,12 @@ Module ModuloLavoro
                         If n2 > Cnt1 Then ElementoSospesoInferiore = n2
 
                         TogliElemento(ElementoSospesoInferiore)
-                        NrPuntiTolti = NrPuntiTolti + 1
+                        NrElTolti = NrElTolti + 1
 
-                        ' A removed index beyond NrElem - NrPuntiTolti lies outside the range
+                        ' A removed index beyond NrElem - NrElTolti lies outside the range
                         ' still counted as live, so that removal is taken back out of the count.
-                        If ElementoSospesoInferiore > (NrElem - NrPuntiTolti) Then
-                            NrPuntiTolti = NrPuntiTolti - 1
+                        If ElementoSospesoInferiore > (NrElem - NrElTolti) Then
+                            NrElTolti = NrElTolti - 1
                         End If
 
                         ElementoSospesoInferiore = 0
@@ -135,11 +135,11 @@ Module ModuloLavoro
 
         ' The For bounds above were fixed when each loop started, so the whole pass compares pairs
         ' over the count from before it; NrElem is reduced only here.
-        NrElem = NrElem - NrPuntiTolti
+        NrElem = NrElem - NrElTolti
 
 
         'TOGLIE EVENTUALI ELEMENTI ISOLATI
-        NrPuntiTolti = 0
+        NrElTolti = 0
         n1 = 0
 
 821:
@@ -178,9 +178,9 @@ Module ModuloLavoro
 
 822:
         'PRENDI IL PRIMO ELEMENTO(CORRISPONDENZA TRA IL PUNTO E L'ELEMENTO)
-        NrElem = NrElem - NrPuntiTolti
+        NrElem = NrElem - NrElTolti
 
-        NrPuntiTolti = 0
+        NrElTolti = 0
 
 
         XP(1) = XP(1)
