@@ -77,8 +77,8 @@ Module ModDatidemo
     Public EY() As Single
     Public FOS() As Single
     '-----------------------------------
-    Public MaxOffsXSlopeX As Single              'minima X dei nodi
-    Public MaxOffsYSlopeY As Single              'minima Y dei nodi
+    Public MinXNodi As Single              'minima X dei nodi
+    Public MinYNodi As Single              'minima Y dei nodi
     '-----------------------------------
     Public XP() As Single
     Public YP() As Single
@@ -1044,14 +1044,14 @@ Module ModDatidemo
         xL = "Dieci"
         '---------------
 
-        MaxOffsXSlopeX = 1000000000000000.0#
-        MaxOffsYSlopeY = 1000000000000000.0#
+        MinXNodi = 1000000000000000.0#
+        MinYNodi = 1000000000000000.0#
         For j10 = 1 To NrPunti
-            If XP(j10) < MaxOffsXSlopeX Then
-                MaxOffsXSlopeX = XP(j10)
+            If XP(j10) < MinXNodi Then
+                MinXNodi = XP(j10)
             End If
-            If YP(j10) < MaxOffsYSlopeY Then
-                MaxOffsYSlopeY = YP(j10)
+            If YP(j10) < MinYNodi Then
+                MinYNodi = YP(j10)
             End If
 
         Next j10
