@@ -996,20 +996,6 @@ Module ModDatidemo
         Dim kn As Integer
 
         '-----------------------------------------
-        Dim xA As String
-        Dim xB As String
-        Dim xC As String
-        Dim xD As String
-        Dim xE As String
-        Dim xF As String
-        Dim xG As String
-        Dim xH As String
-        Dim xI As String
-        Dim xL As String
-
-        '-----------------------------------------
-        Dim Nriga As Integer
-        Dim j1 As Integer
         Dim j2 As Integer
         Dim j3 As Integer
         Dim j4 As Integer
@@ -1017,31 +1003,10 @@ Module ModDatidemo
         Dim j6 As Integer
         Dim j7 As Integer
         Dim j8 As Integer
-        Dim j9 As Integer
         Dim j10 As Integer
         '---------------------------
         Azione = "CALCOLOFEM"
-        Nriga = 1
-        j1 = 2
-        j2 = 3
-        j3 = 4
-        j4 = 5
-        j5 = 6
-        j6 = 7
-        j7 = 8
-        j8 = 9
-        j9 = 10
 
-        xA = "Uno"
-        xB = "Due"
-        xC = "Tre"
-        xD = "Quattro"
-        xE = "Cinque"
-        xF = "Sei"
-        xG = "Sette"
-        xH = "Otto"
-        xI = "Nove"
-        xL = "Dieci"
         '---------------
 
         MinXNodi = 1000000000000000.0#
@@ -1097,7 +1062,7 @@ Module ModDatidemo
         PrintLine(NF0, xn)
         xn = "N"
         PrintLine(NF0, xn)
-        xn = xL
+        xn = "Dieci"
         PrintLine(NF0, xn)
         xn = "Other_Data"
         PrintLine(NF0, xn)
