@@ -177,7 +177,7 @@ Module ModDatidemo
         Dim xk As Integer
         Dim ValoreLetto As Double
         Dim LineaLetta As String
-        Dim FileName As String
+        Dim Separatore As String
         Dim i As Integer
         Dim j As Integer
 
@@ -276,7 +276,7 @@ Module ModDatidemo
         xk = LineInput(Nf)
         TipologiaFalda = xk
 
-        FileName = LineInput(Nf)
+        Separatore = LineInput(Nf)
         LineaLetta = LineInput(Nf)
 
         'numero strati
@@ -398,7 +398,7 @@ Module ModDatidemo
             End If
         Next
 
-        FileName = LineInput(Nf)
+        Separatore = LineInput(Nf)
         If CriteriGEO = "UNICO" Then
             'NIL
 
@@ -413,7 +413,7 @@ Module ModDatidemo
             xk = LineInput(Nf)
             AltezzaPendioHB = xk
 
-            FileName = LineInput(Nf)
+            Separatore = LineInput(Nf)
 
 
         End If
@@ -467,10 +467,10 @@ Module ModDatidemo
             xk = LineInput(Nf)
             MatElem(i) = xk
 
-            FileName = LineInput(Nf)
+            Separatore = LineInput(Nf)
         Next i
 
-        FileName = LineInput(Nf)
+        Separatore = LineInput(Nf)
 
         'NODI_DEFINITION 
         LineaLetta = LineInput(Nf)
@@ -502,10 +502,10 @@ Module ModDatidemo
             xk = LineInput(Nf)
             LIBERTA(i, 2) = xk
 
-            FileName = LineInput(Nf)
+            Separatore = LineInput(Nf)
         Next i
 
-        FileName = LineInput(Nf)
+        Separatore = LineInput(Nf)
 
         'SET_OF_SAFETY_FACTORS
         LineaLetta = LineInput(Nf)
@@ -521,7 +521,7 @@ Module ModDatidemo
             xk = LineInput(Nf)
             ValoreLetto = LineInput(Nf)
             FOS(i) = ValoreLetto
-            FileName = LineInput(Nf)
+            Separatore = LineInput(Nf)
         Next i
         'FOS_for_first_no_convergence 
         LineaLetta = LineInput(Nf)
@@ -535,7 +535,7 @@ Module ModDatidemo
         IterazioneFinale = xk
         ITS = xk
 
-        FileName = LineInput(Nf)
+        Separatore = LineInput(Nf)
 
 
         LineaLetta = LineInput(Nf)
@@ -545,7 +545,7 @@ Module ModDatidemo
             xk = LineInput(Nf)
             MostraSTR(i) = xk
         Next i
-        FileName = LineInput(Nf)
+        Separatore = LineInput(Nf)
 
         ' Newer formats read visibility, surcharges, nodal loads and earthquake data here, then
         ' jump to label 34, bypassing the OLD-only block below.
@@ -583,9 +583,9 @@ Module ModDatidemo
                 Sovracc1V(xk) = Val(LineaLetta)
                 LineaLetta = LineInput(Nf)
                 Sovracc2V(xk) = Val(LineaLetta)
-                FileName = LineInput(Nf)
+                Separatore = LineInput(Nf)
             Next i
-            FileName = LineInput(Nf)
+            Separatore = LineInput(Nf)
 
             MaxCarUnif = 0
             ' Any node inside ±1e6 replaces these starting values. With no nodes they stay as set.
@@ -620,7 +620,7 @@ Module ModDatidemo
                 CarPuntoH(xk) = Val(LineaLetta)
                 LineaLetta = LineInput(Nf)
                 CarPuntoV(xk) = Val(LineaLetta)
-                FileName = LineInput(Nf)
+                Separatore = LineInput(Nf)
             Next i
 
             'SISMA
@@ -680,7 +680,7 @@ Module ModDatidemo
 
         LineaLetta = LineInput(Nf)
         NrElemCarichi = Val(LineaLetta)
-        FileName = LineInput(Nf)
+        Separatore = LineInput(Nf)
         LineaLetta = LineInput(Nf)
 
         For i = 1 To NrElemCarichi
