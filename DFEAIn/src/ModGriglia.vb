@@ -1501,9 +1501,7 @@ lab773:     Next Ipunto
         Dim iElemento02 As Integer
         Dim ISpezzato As Integer
         Dim Ipunto As Integer
-        Dim PuntoPopolare As Integer
         Dim iNuovoPunto As Integer
-        PuntoPopolare = ElemInAnalisi
 
         NrElem = NrElem + 1
         RiDimIntVettore(NrElem + 1, NrElem + 2, TipoEl, TipoEl)
@@ -1558,7 +1556,7 @@ lab773:     Next Ipunto
         ELEM(ElemInAnalisi, 8) = NrPunti + 3
         TipoEl(ElemInAnalisi) = 1
         TipoEl(ElemInAnalisi + 1) = 2
-        MatElem(ElemInAnalisi + 1) = MatElem(PuntoPopolare)
+        MatElem(ElemInAnalisi + 1) = MatElem(ElemInAnalisi)
 
 
         RidimLiberta2(NrPunti + 1, NrPunti + 5, LIBERTA, LIBERTA)
@@ -1590,9 +1588,7 @@ lab773:     Next Ipunto
         Dim iElemento02 As Integer
         Dim ISpezzato As Integer
         Dim Ipunto As Integer
-        Dim PuntoPopolare As Integer
         Dim iNuovoPunto As Integer
-        PuntoPopolare = ElemInAnalisi
 
         RiDimIntVettore(NrElem + 1, NrElem + 2, TipoEl, TipoEl)
         Ridimensiona8(ELEM, ELEM, NrElem + 1, NrElem + 2)
