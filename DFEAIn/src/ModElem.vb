@@ -2380,25 +2380,25 @@ EvitelEl:
     ''' </summary>
     Public Sub TogliElemento(ByVal Numero)
         Dim jo As Integer
-        Dim NuovoNrElem As Object
-        For NuovoNrElem = Numero To NrElem - 1
-            TipoEl(NuovoNrElem) = TipoEl(NuovoNrElem + 1)
-            Sovracc1H(NuovoNrElem) = Sovracc1H(NuovoNrElem + 1)
-            Sovracc2H(NuovoNrElem) = Sovracc2H(NuovoNrElem + 1)
-            Sovracc1V(NuovoNrElem) = Sovracc1V(NuovoNrElem + 1)
-            Sovracc2V(NuovoNrElem) = Sovracc2V(NuovoNrElem + 1)
-            MatElem(NuovoNrElem) = MatElem(NuovoNrElem + 1)
-            ElSegnato(NuovoNrElem) = ElSegnato(NuovoNrElem + 1)
-            Sovracc1V(NuovoNrElem) = Sovracc1V(NuovoNrElem + 1)
-            Sovracc2V(NuovoNrElem) = Sovracc2V(NuovoNrElem + 1)
-            Sovracc1H(NuovoNrElem) = Sovracc1H(NuovoNrElem + 1)
-            Sovracc2H(NuovoNrElem) = Sovracc2H(NuovoNrElem + 1)
+        Dim El As Object
+        For El = Numero To NrElem - 1
+            TipoEl(El) = TipoEl(El + 1)
+            Sovracc1H(El) = Sovracc1H(El + 1)
+            Sovracc2H(El) = Sovracc2H(El + 1)
+            Sovracc1V(El) = Sovracc1V(El + 1)
+            Sovracc2V(El) = Sovracc2V(El + 1)
+            MatElem(El) = MatElem(El + 1)
+            ElSegnato(El) = ElSegnato(El + 1)
+            Sovracc1V(El) = Sovracc1V(El + 1)
+            Sovracc2V(El) = Sovracc2V(El + 1)
+            Sovracc1H(El) = Sovracc1H(El + 1)
+            Sovracc2H(El) = Sovracc2H(El + 1)
 
             For jo = 1 To 8
-                ELEM(NuovoNrElem, jo) = ELEM(NuovoNrElem + 1, jo)
+                ELEM(El, jo) = ELEM(El + 1, jo)
             Next jo
 
-        Next NuovoNrElem
+        Next El
     End Sub
     ''' <summary>
     ''' Counts node numbers that no element uses and lowers NrPunti by that count. It then calls
