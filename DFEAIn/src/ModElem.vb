@@ -1448,7 +1448,7 @@ FineColonna:
     ''' </summary>
     Public Sub PreparaCalcoloFEM()
         Dim Rin As String
-        Dim IwQ As Integer, Iq As Integer, ii As Integer, i As Integer, jk As Integer, K As Integer
+        Dim Cnt As Integer, Iq As Integer, ii As Integer, i As Integer, jk As Integer, K As Integer
         Dim ElemDx As Integer, AnElem As Integer, ElemSup As Integer, ElemInf As Integer, k1 As Integer
         Dim ElemPunto As Integer, ElementoNumero As Integer, ProT As Integer, proxi As Integer
         Dim ElDoppio As Integer, NrTolti As Integer, ElTolti As Integer
@@ -1578,27 +1578,27 @@ FineTogli:
         XP(1) = XP(1)
 
         ' The first column starts at the element CercaPrimoEl reaches. Each pass of StartColonna
-        ' first grows the per-column arrays by one entry. It then organises column IwQ and looks
+        ' first grows the per-column arrays by one entry. It then organises column Cnt and looks
         ' for a right neighbour to start the next column. The walk ends at EEnd.
         CercaPrimoEl(ElemPunto)
         FirstElem(1) = ElemPunto
         ElementoNumero = FirstElem(1)
         NrTotColonne = 1
-        IwQ = 1
+        Cnt = 1
 
 StartColonna:
         ' A column is organised only when its start element differs from the last one. A start
         ' element reached twice therefore ends the walk instead of repeating the column.
         If Iq <> ElementoNumero Then
             Iq = ElementoNumero
-            RiDimIntVettore(IwQ + 1, IwQ + 2, OldFirstElem, OldFirstElem)
-            RiDimIntVettore(IwQ + 1, IwQ + 2, FirstElem, FirstElem)
-            RiDimIntVettore(IwQ + 1, IwQ + 2, LastElem, LastElem)
-            RiDimIntVettore(IwQ + 1, IwQ + 2, NRElementiColonna, NRElementiColonna)
-            RiDimIntVettore(IwQ + 1, IwQ + 2, NrSpezzatiLocali, NrSpezzatiLocali)
-            RiDimIntVettore(IwQ + 1, IwQ + 2, OffsRigheSup, OffsRigheSup)
-            RiDimIntVettore(IwQ + 1, IwQ + 2, OffsRigheInf, OffsRigheInf)
-            OrganizzaElementiColonna(IwQ, ElementoNumero)
+            RiDimIntVettore(Cnt + 1, Cnt + 2, OldFirstElem, OldFirstElem)
+            RiDimIntVettore(Cnt + 1, Cnt + 2, FirstElem, FirstElem)
+            RiDimIntVettore(Cnt + 1, Cnt + 2, LastElem, LastElem)
+            RiDimIntVettore(Cnt + 1, Cnt + 2, NRElementiColonna, NRElementiColonna)
+            RiDimIntVettore(Cnt + 1, Cnt + 2, NrSpezzatiLocali, NrSpezzatiLocali)
+            RiDimIntVettore(Cnt + 1, Cnt + 2, OffsRigheSup, OffsRigheSup)
+            RiDimIntVettore(Cnt + 1, Cnt + 2, OffsRigheInf, OffsRigheInf)
+            OrganizzaElementiColonna(Cnt, ElementoNumero)
             AnElem = ElementoNumero
             ' Type 2 and 4 start elements are first climbed to the topmost element above them.
             If TipoEl(AnElem) = 2 Or TipoEl(AnElem) = 4 Then
@@ -1610,7 +1610,7 @@ StartColonna:
             End If
 SuseguoOra:
             ElementoNumero = AnElem
-            For ii = 1 To NRElementiColonna(IwQ)
+            For ii = 1 To NRElementiColonna(Cnt)
                 CercaElProxInf(AnElem, ElemInf)
                 k1 = TipoEl(ElemInf)
                 If k1 = 1 Or k1 = 4 Then
@@ -1621,7 +1621,7 @@ SuseguoOra:
                         If ElemDx = 0 And ElemInf = 0 Then GoTo EEnd
                         ElementoNumero = ElemDx
                         NrTotColonne = NrTotColonne + 1
-                        IwQ = IwQ + 1
+                        Cnt = Cnt + 1
                         GoTo StartColonna
                     End If
                     CercaElProxSup(AnElem, ElemSup)
@@ -1632,7 +1632,7 @@ SuseguoOra:
                     If ElemDx <> 0 And TipoEl(ElemDx) <> 3 And TipoEl(ElemDx) <> 2 Then
                         ElementoNumero = ElemDx
                         NrTotColonne = NrTotColonne + 1
-                        IwQ = IwQ + 1
+                        Cnt = Cnt + 1
                         GoTo StartColonna
                     End If
                     If ElemDx = 0 And ElemInf = 0 Then GoTo EEnd
@@ -1652,7 +1652,7 @@ neeXT:
                     If ElemDx <> 0 And TipoEl(ElemDx) <> 2 And TipoEl(ElemDx) <> 3 Then
                         ElementoNumero = ElemDx
                         NrTotColonne = NrTotColonne + 1
-                        IwQ = IwQ + 1
+                        Cnt = Cnt + 1
                         GoTo StartColonna
                     End If
                     AnElem = ElemInf
@@ -1663,7 +1663,7 @@ neeXT:
                     If ElemDx <> 0 And TipoEl(ElemDx) <> 2 And TipoEl(ElemDx) <> 3 Then
                         ElementoNumero = ElemDx
                         NrTotColonne = NrTotColonne + 1
-                        IwQ = IwQ + 1
+                        Cnt = Cnt + 1
                         GoTo StartColonna
                     End If
                     If ElemInf = 0 And ElemDx = 0 Then GoTo EEnd
@@ -1676,10 +1676,10 @@ EEnd:
         ' CORRISPONDENZE(1) = 7 gives ANTICorrispondenze(7) = 1.
         ReDim ANTICorrispondenze(NrElem + 1)
 
-        For IwQ = 1 To NrElem
-            AnElem = CORRISPONDENZE(IwQ)
-            ANTICorrispondenze(AnElem) = IwQ
-        Next IwQ
+        For Cnt = 1 To NrElem
+            AnElem = CORRISPONDENZE(Cnt)
+            ANTICorrispondenze(AnElem) = Cnt
+        Next Cnt
 
         CORRISPONDENZE(1) = CORRISPONDENZE(1)
 
@@ -1688,22 +1688,22 @@ EEnd:
         OrganizzaPuntiPrimaColonna()
         NrElem = NrElem
 
-        For IwQ = 2 To NrCol
+        For Cnt = 2 To NrCol
 
-            OrganizzaPuntiAltraColonna(IwQ)
+            OrganizzaPuntiAltraColonna(Cnt)
 
-        Next IwQ
+        Next Cnt
 
         NrPunti = NrPunti
         ProT = 0
         ' The new node count is the highest node number found in NewElem.
-        For IwQ = 1 To NrElem                'Ora calcolo il nr. di punti
+        For Cnt = 1 To NrElem                'Ora calcolo il nr. di punti
             For jk = 1 To 8
-                If NewElem(IwQ, jk) > ProT Then
-                    ProT = NewElem(IwQ, jk)
+                If NewElem(Cnt, jk) > ProT Then
+                    ProT = NewElem(Cnt, jk)
                 End If
             Next jk
-        Next IwQ
+        Next Cnt
         NrPunti = ProT
         Rinumeratutto()
         NrPunti = NrPunti
