@@ -70,7 +70,6 @@ Module ModGrafica
     Public VisNumNodi As String
     Public NodoNr1, NodoNr2
     Public ElNr1, ElNr2
-    Public zzz As Integer
     '--------------------------------------------------------------------------------
     'Azzeramento di alcuni parametri grafici nel momento in cui si apre un nuovo file
     '--------------------------------------------------------------------------------
