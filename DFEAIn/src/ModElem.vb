@@ -942,7 +942,6 @@ Ultimo:
         Dim Spezzati As Integer
         Dim TipoElemSup As Integer
         Dim NewPtoCont As Integer
-        Dim NewBBn As Integer
 
         Col = 1
         ReDim NewElem(NrElem + 1, 9)
@@ -1002,11 +1001,9 @@ ElemRettangSx:
         ' right after it.
         NewPtoCont = NewPtoCont + 2
 NewElem1:
-        NewBBn = 0
         Crt = Crt + 1
         CercaNEWElProxSup(Crt, NuovElemSup)
         TipoElemSup = TipoEl(CORRISPONDENZE(NuovElemSup))
-        If TipoElemSup = 4 Then NewBBn = 3
 
         If Crt > NRElementiColonna(Col) Then GoTo Elemconpendenza1
 
@@ -2357,13 +2354,11 @@ EvitelEl:
         ' Riporta le coordinate degli 8 punti dell'elemento richiesto e
         ' i numeri d'equazione (16) presi dalla matrice STEERING
         Dim i As Integer, R As Integer, t As Integer
-        Dim b As Integer
 
         For i = 1 To 16
             G(i) = 0
         Next i
         For R = 1 To 8
-            b = 2 * (R - 1)
             Coord(R, 1) = XP(ELEM(Elemento, R))
             Coord(R, 2) = YP(ELEM(Elemento, R))
         Next R
