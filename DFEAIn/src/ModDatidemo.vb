@@ -77,8 +77,8 @@ Module ModDatidemo
     Public EY() As Single
     Public FOS() As Single
     '-----------------------------------
-    Public MaxOffsXSlopeX As Single              'minima X dei nodi
-    Public MaxOffsYSlopeY As Single              'minima Y dei nodi
+    Public MinXNodi As Single              'minima X dei nodi
+    Public MinYNodi As Single              'minima Y dei nodi
     '-----------------------------------
     Public XP() As Single
     Public YP() As Single
@@ -177,7 +177,7 @@ Module ModDatidemo
         Dim xk As Integer
         Dim ValoreLetto As Double
         Dim LineaLetta As String
-        Dim FileName As String
+        Dim Separatore As String
         Dim i As Integer
         Dim j As Integer
 
@@ -276,7 +276,7 @@ Module ModDatidemo
         xk = LineInput(Nf)
         TipologiaFalda = xk
 
-        FileName = LineInput(Nf)
+        Separatore = LineInput(Nf)
         LineaLetta = LineInput(Nf)
 
         'numero strati
@@ -398,7 +398,7 @@ Module ModDatidemo
             End If
         Next
 
-        FileName = LineInput(Nf)
+        Separatore = LineInput(Nf)
         If CriteriGEO = "UNICO" Then
             'NIL
 
@@ -413,7 +413,7 @@ Module ModDatidemo
             xk = LineInput(Nf)
             AltezzaPendioHB = xk
 
-            FileName = LineInput(Nf)
+            Separatore = LineInput(Nf)
 
 
         End If
@@ -467,10 +467,10 @@ Module ModDatidemo
             xk = LineInput(Nf)
             MatElem(i) = xk
 
-            FileName = LineInput(Nf)
+            Separatore = LineInput(Nf)
         Next i
 
-        FileName = LineInput(Nf)
+        Separatore = LineInput(Nf)
 
         'NODI_DEFINITION 
         LineaLetta = LineInput(Nf)
@@ -502,10 +502,10 @@ Module ModDatidemo
             xk = LineInput(Nf)
             LIBERTA(i, 2) = xk
 
-            FileName = LineInput(Nf)
+            Separatore = LineInput(Nf)
         Next i
 
-        FileName = LineInput(Nf)
+        Separatore = LineInput(Nf)
 
         'SET_OF_SAFETY_FACTORS
         LineaLetta = LineInput(Nf)
@@ -521,7 +521,7 @@ Module ModDatidemo
             xk = LineInput(Nf)
             ValoreLetto = LineInput(Nf)
             FOS(i) = ValoreLetto
-            FileName = LineInput(Nf)
+            Separatore = LineInput(Nf)
         Next i
         'FOS_for_first_no_convergence 
         LineaLetta = LineInput(Nf)
@@ -535,7 +535,7 @@ Module ModDatidemo
         IterazioneFinale = xk
         ITS = xk
 
-        FileName = LineInput(Nf)
+        Separatore = LineInput(Nf)
 
 
         LineaLetta = LineInput(Nf)
@@ -545,7 +545,7 @@ Module ModDatidemo
             xk = LineInput(Nf)
             MostraSTR(i) = xk
         Next i
-        FileName = LineInput(Nf)
+        Separatore = LineInput(Nf)
 
         ' Newer formats read visibility, surcharges, nodal loads and earthquake data here, then
         ' jump to label 34, bypassing the OLD-only block below.
@@ -583,9 +583,9 @@ Module ModDatidemo
                 Sovracc1V(xk) = Val(LineaLetta)
                 LineaLetta = LineInput(Nf)
                 Sovracc2V(xk) = Val(LineaLetta)
-                FileName = LineInput(Nf)
+                Separatore = LineInput(Nf)
             Next i
-            FileName = LineInput(Nf)
+            Separatore = LineInput(Nf)
 
             MaxCarUnif = 0
             ' Any node inside ±1e6 replaces these starting values. With no nodes they stay as set.
@@ -620,7 +620,7 @@ Module ModDatidemo
                 CarPuntoH(xk) = Val(LineaLetta)
                 LineaLetta = LineInput(Nf)
                 CarPuntoV(xk) = Val(LineaLetta)
-                FileName = LineInput(Nf)
+                Separatore = LineInput(Nf)
             Next i
 
             'SISMA
@@ -680,7 +680,7 @@ Module ModDatidemo
 
         LineaLetta = LineInput(Nf)
         NrElemCarichi = Val(LineaLetta)
-        FileName = LineInput(Nf)
+        Separatore = LineInput(Nf)
         LineaLetta = LineInput(Nf)
 
         For i = 1 To NrElemCarichi
@@ -996,20 +996,6 @@ Module ModDatidemo
         Dim kn As Integer
 
         '-----------------------------------------
-        Dim xA As String
-        Dim xB As String
-        Dim xC As String
-        Dim xD As String
-        Dim xE As String
-        Dim xF As String
-        Dim xG As String
-        Dim xH As String
-        Dim xI As String
-        Dim xL As String
-
-        '-----------------------------------------
-        Dim Nriga As Integer
-        Dim j1 As Integer
         Dim j2 As Integer
         Dim j3 As Integer
         Dim j4 As Integer
@@ -1017,41 +1003,20 @@ Module ModDatidemo
         Dim j6 As Integer
         Dim j7 As Integer
         Dim j8 As Integer
-        Dim j9 As Integer
         Dim j10 As Integer
         '---------------------------
         Azione = "CALCOLOFEM"
-        Nriga = 1
-        j1 = 2
-        j2 = 3
-        j3 = 4
-        j4 = 5
-        j5 = 6
-        j6 = 7
-        j7 = 8
-        j8 = 9
-        j9 = 10
 
-        xA = "Uno"
-        xB = "Due"
-        xC = "Tre"
-        xD = "Quattro"
-        xE = "Cinque"
-        xF = "Sei"
-        xG = "Sette"
-        xH = "Otto"
-        xI = "Nove"
-        xL = "Dieci"
         '---------------
 
-        MaxOffsXSlopeX = 1000000000000000.0#
-        MaxOffsYSlopeY = 1000000000000000.0#
+        MinXNodi = 1000000000000000.0#
+        MinYNodi = 1000000000000000.0#
         For j10 = 1 To NrPunti
-            If XP(j10) < MaxOffsXSlopeX Then
-                MaxOffsXSlopeX = XP(j10)
+            If XP(j10) < MinXNodi Then
+                MinXNodi = XP(j10)
             End If
-            If YP(j10) < MaxOffsYSlopeY Then
-                MaxOffsYSlopeY = YP(j10)
+            If YP(j10) < MinYNodi Then
+                MinYNodi = YP(j10)
             End If
 
         Next j10
@@ -1097,7 +1062,7 @@ Module ModDatidemo
         PrintLine(NF0, xn)
         xn = "N"
         PrintLine(NF0, xn)
-        xn = xL
+        xn = "Dieci"
         PrintLine(NF0, xn)
         xn = "Other_Data"
         PrintLine(NF0, xn)

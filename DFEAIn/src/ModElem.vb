@@ -942,7 +942,6 @@ Ultimo:
         Dim Spezzati As Integer
         Dim TipoElemSup As Integer
         Dim NewPtoCont As Integer
-        Dim NewBBn As Integer
 
         Col = 1
         ReDim NewElem(NrElem + 1, 9)
@@ -1002,11 +1001,9 @@ ElemRettangSx:
         ' right after it.
         NewPtoCont = NewPtoCont + 2
 NewElem1:
-        NewBBn = 0
         Crt = Crt + 1
         CercaNEWElProxSup(Crt, NuovElemSup)
         TipoElemSup = TipoEl(CORRISPONDENZE(NuovElemSup))
-        If TipoElemSup = 4 Then NewBBn = 3
 
         If Crt > NRElementiColonna(Col) Then GoTo Elemconpendenza1
 
@@ -1448,8 +1445,8 @@ FineColonna:
     ''' </summary>
     Public Sub PreparaCalcoloFEM()
         Dim Rin As String
-        Dim IwQ As Integer, Iq As Integer, ii As Integer, i As Integer, jk As Integer, K As Integer
-        Dim Dir As Integer, AnElem As Integer, NewPunto44 As Integer, TipoBis As Integer, k1 As Integer
+        Dim Cnt As Integer, Iq As Integer, ii As Integer, i As Integer, jk As Integer, K As Integer
+        Dim ElemDx As Integer, AnElem As Integer, ElemSup As Integer, ElemInf As Integer, k1 As Integer
         Dim ElemPunto As Integer, ElementoNumero As Integer, ProT As Integer, proxi As Integer
         Dim ElDoppio As Integer, NrTolti As Integer, ElTolti As Integer
 
@@ -1578,95 +1575,95 @@ FineTogli:
         XP(1) = XP(1)
 
         ' The first column starts at the element CercaPrimoEl reaches. Each pass of StartColonna
-        ' first grows the per-column arrays by one entry. It then organises column IwQ and looks
+        ' first grows the per-column arrays by one entry. It then organises column Cnt and looks
         ' for a right neighbour to start the next column. The walk ends at EEnd.
         CercaPrimoEl(ElemPunto)
         FirstElem(1) = ElemPunto
         ElementoNumero = FirstElem(1)
         NrTotColonne = 1
-        IwQ = 1
+        Cnt = 1
 
 StartColonna:
         ' A column is organised only when its start element differs from the last one. A start
         ' element reached twice therefore ends the walk instead of repeating the column.
         If Iq <> ElementoNumero Then
             Iq = ElementoNumero
-            RiDimIntVettore(IwQ + 1, IwQ + 2, OldFirstElem, OldFirstElem)
-            RiDimIntVettore(IwQ + 1, IwQ + 2, FirstElem, FirstElem)
-            RiDimIntVettore(IwQ + 1, IwQ + 2, LastElem, LastElem)
-            RiDimIntVettore(IwQ + 1, IwQ + 2, NRElementiColonna, NRElementiColonna)
-            RiDimIntVettore(IwQ + 1, IwQ + 2, NrSpezzatiLocali, NrSpezzatiLocali)
-            RiDimIntVettore(IwQ + 1, IwQ + 2, OffsRigheSup, OffsRigheSup)
-            RiDimIntVettore(IwQ + 1, IwQ + 2, OffsRigheInf, OffsRigheInf)
-            OrganizzaElementiColonna(IwQ, ElementoNumero)
+            RiDimIntVettore(Cnt + 1, Cnt + 2, OldFirstElem, OldFirstElem)
+            RiDimIntVettore(Cnt + 1, Cnt + 2, FirstElem, FirstElem)
+            RiDimIntVettore(Cnt + 1, Cnt + 2, LastElem, LastElem)
+            RiDimIntVettore(Cnt + 1, Cnt + 2, NRElementiColonna, NRElementiColonna)
+            RiDimIntVettore(Cnt + 1, Cnt + 2, NrSpezzatiLocali, NrSpezzatiLocali)
+            RiDimIntVettore(Cnt + 1, Cnt + 2, OffsRigheSup, OffsRigheSup)
+            RiDimIntVettore(Cnt + 1, Cnt + 2, OffsRigheInf, OffsRigheInf)
+            OrganizzaElementiColonna(Cnt, ElementoNumero)
             AnElem = ElementoNumero
             ' Type 2 and 4 start elements are first climbed to the topmost element above them.
             If TipoEl(AnElem) = 2 Or TipoEl(AnElem) = 4 Then
                 Do
-                    CercaElProxSup(AnElem, NewPunto44)
-                    If NewPunto44 <> 0 Then AnElem = NewPunto44
-                    If NewPunto44 = 0 Then GoTo SuseguoOra
+                    CercaElProxSup(AnElem, ElemSup)
+                    If ElemSup <> 0 Then AnElem = ElemSup
+                    If ElemSup = 0 Then GoTo SuseguoOra
                 Loop
             End If
 SuseguoOra:
             ElementoNumero = AnElem
-            For ii = 1 To NRElementiColonna(IwQ)
-                CercaElProxInf(AnElem, TipoBis)
-                k1 = TipoEl(TipoBis)
+            For ii = 1 To NRElementiColonna(Cnt)
+                CercaElProxInf(AnElem, ElemInf)
+                k1 = TipoEl(ElemInf)
                 If k1 = 1 Or k1 = 4 Then
-                    AnElem = TipoBis
+                    AnElem = ElemInf
                 Else
-                    CercaElProxDx(TipoBis, Dir)
-                    If Dir <> 0 And TipoEl(TipoBis) <> 1 And TipoEl(TipoBis) <> 4 Then
-                        If Dir = 0 And TipoBis = 0 Then GoTo EEnd
-                        ElementoNumero = Dir
+                    CercaElProxDx(ElemInf, ElemDx)
+                    If ElemDx <> 0 And TipoEl(ElemInf) <> 1 And TipoEl(ElemInf) <> 4 Then
+                        If ElemDx = 0 And ElemInf = 0 Then GoTo EEnd
+                        ElementoNumero = ElemDx
                         NrTotColonne = NrTotColonne + 1
-                        IwQ = IwQ + 1
+                        Cnt = Cnt + 1
                         GoTo StartColonna
                     End If
-                    CercaElProxSup(AnElem, NewPunto44)
-                    AnElem = NewPunto44
-                    CercaElProxDx(NewPunto44, Dir)
-                    If NewPunto44 <> 0 And Dir = 0 Then GoTo neeXT
-                    If NewPunto44 = 0 And Dir = 0 Then GoTo EEnd
-                    If Dir <> 0 And TipoEl(Dir) <> 3 And TipoEl(Dir) <> 2 Then
-                        ElementoNumero = Dir
+                    CercaElProxSup(AnElem, ElemSup)
+                    AnElem = ElemSup
+                    CercaElProxDx(ElemSup, ElemDx)
+                    If ElemSup <> 0 And ElemDx = 0 Then GoTo neeXT
+                    If ElemSup = 0 And ElemDx = 0 Then GoTo EEnd
+                    If ElemDx <> 0 And TipoEl(ElemDx) <> 3 And TipoEl(ElemDx) <> 2 Then
+                        ElementoNumero = ElemDx
                         NrTotColonne = NrTotColonne + 1
-                        IwQ = IwQ + 1
+                        Cnt = Cnt + 1
                         GoTo StartColonna
                     End If
-                    If Dir = 0 And TipoBis = 0 Then GoTo EEnd
-                    If Dir <> 0 And TipoEl(TipoBis) = 1 And TipoEl(TipoBis) = 4 Then
-                        AnElem = TipoBis
-                        CercaElProxInf(AnElem, TipoBis)
-                        AnElem = TipoBis
+                    If ElemDx = 0 And ElemInf = 0 Then GoTo EEnd
+                    If ElemDx <> 0 And TipoEl(ElemInf) = 1 And TipoEl(ElemInf) = 4 Then
+                        AnElem = ElemInf
+                        CercaElProxInf(AnElem, ElemInf)
+                        AnElem = ElemInf
                     End If
 
-                    If Dir = 0 And TipoBis <> 0 Then GoTo neeXT
+                    If ElemDx = 0 And ElemInf <> 0 Then GoTo neeXT
                     GoTo StartColonna
 neeXT:
-                    CercaElProxSup(AnElem, NewPunto44)
-                    AnElem = NewPunto44
-                    CercaElProxDx(NewPunto44, Dir)
-                    If NewPunto44 <> 0 And Dir = 0 Then GoTo neeXT
-                    If Dir <> 0 And TipoEl(Dir) <> 2 And TipoEl(Dir) <> 3 Then
-                        ElementoNumero = Dir
+                    CercaElProxSup(AnElem, ElemSup)
+                    AnElem = ElemSup
+                    CercaElProxDx(ElemSup, ElemDx)
+                    If ElemSup <> 0 And ElemDx = 0 Then GoTo neeXT
+                    If ElemDx <> 0 And TipoEl(ElemDx) <> 2 And TipoEl(ElemDx) <> 3 Then
+                        ElementoNumero = ElemDx
                         NrTotColonne = NrTotColonne + 1
-                        IwQ = IwQ + 1
+                        Cnt = Cnt + 1
                         GoTo StartColonna
                     End If
-                    AnElem = TipoBis
-                    CercaElProxInf(AnElem, TipoBis)
-                    AnElem = TipoBis
-                    CercaElProxDx(TipoBis, Dir)
-                    If TipoBis <> 0 And Dir = 0 Then GoTo neeXT
-                    If Dir <> 0 And TipoEl(Dir) <> 2 And TipoEl(Dir) <> 3 Then
-                        ElementoNumero = Dir
+                    AnElem = ElemInf
+                    CercaElProxInf(AnElem, ElemInf)
+                    AnElem = ElemInf
+                    CercaElProxDx(ElemInf, ElemDx)
+                    If ElemInf <> 0 And ElemDx = 0 Then GoTo neeXT
+                    If ElemDx <> 0 And TipoEl(ElemDx) <> 2 And TipoEl(ElemDx) <> 3 Then
+                        ElementoNumero = ElemDx
                         NrTotColonne = NrTotColonne + 1
-                        IwQ = IwQ + 1
+                        Cnt = Cnt + 1
                         GoTo StartColonna
                     End If
-                    If TipoBis = 0 And Dir = 0 Then GoTo EEnd
+                    If ElemInf = 0 And ElemDx = 0 Then GoTo EEnd
                     GoTo StartColonna
                 End If
             Next ii
@@ -1676,10 +1673,10 @@ EEnd:
         ' CORRISPONDENZE(1) = 7 gives ANTICorrispondenze(7) = 1.
         ReDim ANTICorrispondenze(NrElem + 1)
 
-        For IwQ = 1 To NrElem
-            AnElem = CORRISPONDENZE(IwQ)
-            ANTICorrispondenze(AnElem) = IwQ
-        Next IwQ
+        For Cnt = 1 To NrElem
+            AnElem = CORRISPONDENZE(Cnt)
+            ANTICorrispondenze(AnElem) = Cnt
+        Next Cnt
 
         CORRISPONDENZE(1) = CORRISPONDENZE(1)
 
@@ -1688,22 +1685,22 @@ EEnd:
         OrganizzaPuntiPrimaColonna()
         NrElem = NrElem
 
-        For IwQ = 2 To NrCol
+        For Cnt = 2 To NrCol
 
-            OrganizzaPuntiAltraColonna(IwQ)
+            OrganizzaPuntiAltraColonna(Cnt)
 
-        Next IwQ
+        Next Cnt
 
         NrPunti = NrPunti
         ProT = 0
         ' The new node count is the highest node number found in NewElem.
-        For IwQ = 1 To NrElem                'Ora calcolo il nr. di punti
+        For Cnt = 1 To NrElem                'Ora calcolo il nr. di punti
             For jk = 1 To 8
-                If NewElem(IwQ, jk) > ProT Then
-                    ProT = NewElem(IwQ, jk)
+                If NewElem(Cnt, jk) > ProT Then
+                    ProT = NewElem(Cnt, jk)
                 End If
             Next jk
-        Next IwQ
+        Next Cnt
         NrPunti = ProT
         Rinumeratutto()
         NrPunti = NrPunti
@@ -2357,13 +2354,11 @@ EvitelEl:
         ' Riporta le coordinate degli 8 punti dell'elemento richiesto e
         ' i numeri d'equazione (16) presi dalla matrice STEERING
         Dim i As Integer, R As Integer, t As Integer
-        Dim b As Integer
 
         For i = 1 To 16
             G(i) = 0
         Next i
         For R = 1 To 8
-            b = 2 * (R - 1)
             Coord(R, 1) = XP(ELEM(Elemento, R))
             Coord(R, 2) = YP(ELEM(Elemento, R))
         Next R
@@ -2380,25 +2375,25 @@ EvitelEl:
     ''' </summary>
     Public Sub TogliElemento(ByVal Numero)
         Dim jo As Integer
-        Dim NuovoNrElem As Object
-        For NuovoNrElem = Numero To NrElem - 1
-            TipoEl(NuovoNrElem) = TipoEl(NuovoNrElem + 1)
-            Sovracc1H(NuovoNrElem) = Sovracc1H(NuovoNrElem + 1)
-            Sovracc2H(NuovoNrElem) = Sovracc2H(NuovoNrElem + 1)
-            Sovracc1V(NuovoNrElem) = Sovracc1V(NuovoNrElem + 1)
-            Sovracc2V(NuovoNrElem) = Sovracc2V(NuovoNrElem + 1)
-            MatElem(NuovoNrElem) = MatElem(NuovoNrElem + 1)
-            ElSegnato(NuovoNrElem) = ElSegnato(NuovoNrElem + 1)
-            Sovracc1V(NuovoNrElem) = Sovracc1V(NuovoNrElem + 1)
-            Sovracc2V(NuovoNrElem) = Sovracc2V(NuovoNrElem + 1)
-            Sovracc1H(NuovoNrElem) = Sovracc1H(NuovoNrElem + 1)
-            Sovracc2H(NuovoNrElem) = Sovracc2H(NuovoNrElem + 1)
+        Dim El As Object
+        For El = Numero To NrElem - 1
+            TipoEl(El) = TipoEl(El + 1)
+            Sovracc1H(El) = Sovracc1H(El + 1)
+            Sovracc2H(El) = Sovracc2H(El + 1)
+            Sovracc1V(El) = Sovracc1V(El + 1)
+            Sovracc2V(El) = Sovracc2V(El + 1)
+            MatElem(El) = MatElem(El + 1)
+            ElSegnato(El) = ElSegnato(El + 1)
+            Sovracc1V(El) = Sovracc1V(El + 1)
+            Sovracc2V(El) = Sovracc2V(El + 1)
+            Sovracc1H(El) = Sovracc1H(El + 1)
+            Sovracc2H(El) = Sovracc2H(El + 1)
 
             For jo = 1 To 8
-                ELEM(NuovoNrElem, jo) = ELEM(NuovoNrElem + 1, jo)
+                ELEM(El, jo) = ELEM(El + 1, jo)
             Next jo
 
-        Next NuovoNrElem
+        Next El
     End Sub
     ''' <summary>
     ''' Counts node numbers that no element uses and lowers NrPunti by that count. It then calls
