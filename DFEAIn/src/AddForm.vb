@@ -91,8 +91,8 @@ Public Class AddForm
             Exit Sub
         End If
 
-        Dim Temp1() As Single, Temp2() As Integer, SoToCanc() As String, TempS() As Single
-        ReDim Temp1(NrSo), Temp2(NrSo), TempS(NrStrati)
+        Dim Temp1() As Single, Temp2() As Integer, SoToCanc() As String
+        ReDim Temp1(NrSo), Temp2(NrSo)
         ReDim SoToCanc(NrSo)
 
         ' Arrays are resized only when the count changes; each is rebuilt with NrSo + 1 slots and

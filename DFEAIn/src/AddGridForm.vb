@@ -47,10 +47,10 @@ Public Class AddGridForm
         ' new grid.
         NumeroSalva = NumeroSalva + 1
         SalvataggioGrid(1)
-        Dim i, z, Er As Integer
-        Dim InrcY, InrcX, Somma As Single
+        Dim z, Er As Integer
+        Dim Somma As Single
         Dim postan, postran, posnatan, posnatran, PuntoProblema, t As Integer
-        Dim x1, x2, x3, x4, Xsup, Ysup As Single
+        Dim x1, x2, x3, x4 As Single
         Dim V(4) As Single
         Dim y1, y2, y3, y4 As Single
         Dim V1(4) As Single

@@ -88,7 +88,6 @@ Public Class FormMoreRowCols
     End Sub
 
     Private Sub FormMoreRowCols_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim io
         ' An empty TipoDivisioni makes Watch Selection refuse until a direction is chosen, and
         ' ElementoSegnato 0 means no element is picked yet.
         TipoDivisioni = ""
@@ -107,7 +106,6 @@ Public Class FormMoreRowCols
     End Sub
 
     Private Sub ButtonChiudi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonChiudi.Click
-        Dim i
 
 
         ElemInAnalisi = 0
@@ -126,7 +124,6 @@ Public Class FormMoreRowCols
 
     Private Sub ButtonRidefinisci_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonRidefinisci.Click
         Dim NuoviPunti As Integer
-        Dim i
 
         VisMesh = "SI"
         VisVincoli = "SI"

@@ -4,8 +4,8 @@ Public Class PianoVirtualeZoom
 
     '---------------------------MOUSE!!! (Reset PrimoClick and NrClick sono attivi in DEFAIn)-
     Private Sub PianoVirtualeZoom_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click
-        Dim i, k1, Ptop2, Pbott2, Pbott1, Ptop1, PC, P1f As Integer
-        Dim PSS, PZZ, ElDef, XP1, YP1, XP2, YP2 As Single
+        Dim k1, Pbott2, Pbott1, Ptop1, PC, P1f As Integer
+        Dim PSS, PZZ, XP1, YP1, XP2, YP2 As Single
         Dim Pto1 As Point
         Dim AppSing As Single
 
@@ -364,7 +364,7 @@ Balla:
     End Sub
     Private Sub PianoVirtualeZoom_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
         Dim PC0, Pgrid, I As Integer
-        Dim ElDef, ZZ, XP1 As Single
+        Dim ElDef, XP1 As Single
         ReDim ElSegnato(NrElem + 1)
         If Nr4Pti = 0 Then ReDim PtoSegnato(NrPunti + 1)
         Operazione = "DoppioClick"
@@ -595,9 +595,9 @@ Finite:
 
     End Sub
     Private Sub PianoVirtualeZoom_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        Dim k1, ElDef2, Pto2 As Integer
+        Dim k1 As Integer
         Dim CC As Color
-        Dim PC, PC1, PC2, Pto1, Pto6, Pto5, Pto4, Pto3, PC3 As Point
+        Dim Pto1, Pto6, Pto5 As Point
         LarghezzaForm = Me.Width
         AltezzaForm = Me.Height
 

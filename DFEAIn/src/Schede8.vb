@@ -251,8 +251,6 @@ Public Class Schede8
 
     Private Sub TabMohrCoulomb_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabMohrCoulomb.Click
 
-        Dim cs As Object = Me.Font.Name
-        Dim csf As Object = Me.Font.Bold
         Criterio1 = "MOHR-COULOMB"
     End Sub
 
