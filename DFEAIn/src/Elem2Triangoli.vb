@@ -119,7 +119,6 @@ Public Class Elem2Triangoli
 
     VisMesh = "SI"
 
-    ModoMouse = ModoMouse
     If VisNodi = "NO" Then VisNodi = "SI"
 
     ' This places the dialog at 65% of the main form width. For example, Left 100 and Width 1000

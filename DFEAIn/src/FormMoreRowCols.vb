@@ -63,8 +63,6 @@ Public Class FormMoreRowCols
 
         FEAInput.BringToFront()
 
-        ElemInAnalisi = ElemInAnalisi
-
     End Sub
 
     Private Sub FormMoreRowCols_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed

@@ -21,7 +21,6 @@ Public Class SicuroForm
             FEAInput.Refresh()
 
         Else
-            NrPunti = NrPunti
             If LavoroMouse = "CANCELLATUTTO" Then
 
                 ModVisual.AnnullaOpzioni()
