@@ -6,7 +6,6 @@ Public Class ChangeElemForm
         Dim ContaEL As Integer
         Dim NumEle As Integer
         Dim ElementiSegArr As Integer
-        Dim StrImp As String
 
         TextSoil.Text = ""
         TextSurcharge.Text = ""
@@ -21,12 +20,10 @@ Public Class ChangeElemForm
             End If
         Next
         If NumEle = 0 Or NumEle = 1 Then
-            StrImp = "Change element Nr. " & Str(ElementiSegArr)
-            Text = StrImp
+            Text = "Change element Nr. " & Str(ElementiSegArr)
         End If
         If NumEle > 1 Then
-            StrImp = "Change Nr. " & Str(NumEle) & " Elements"
-            Text = StrImp
+            Text = "Change Nr. " & Str(NumEle) & " Elements"
         End If
 
         If ElementoSegnato <= NrElem Then TextSoil.Text = Str(MatElem(ElementoSegnato))
