@@ -49,7 +49,7 @@ Public Class AddGridForm
         SalvataggioGrid(1)
         Dim z, Er As Integer
         Dim Somma As Single
-        Dim postan, postran, posnatan, posnatran, PuntoProblema, t As Integer
+        Dim Pt1, Pt2, Pt3, Pt4, PuntoProblema, t As Integer
         Dim x1, x2, x3, x4 As Single
         Dim V(4) As Single
         Dim y1, y2, y3, y4 As Single
@@ -85,13 +85,13 @@ Public Class AddGridForm
         '''''' RIORDINO I PUNTI PER LA GRIGLIA DA CREARE
 
 
-        Riordina4Punti(Pto1Grid, Pto2Grid, Pto3Grid, Pto4Grid, V, V1, postan, postran, posnatan, posnatran)
+        Riordina4Punti(Pto1Grid, Pto2Grid, Pto3Grid, Pto4Grid, V, V1, Pt1, Pt2, Pt3, Pt4)
         ' Riordina4Punti returns the corner indices in their new order, so the coordinates are
         ' read again from XP/YP; x1..y4 still hold the order in which the points were picked.
-        Pto1Grid = postan
-        Pto2Grid = postran
-        Pto3Grid = posnatan
-        Pto4Grid = posnatran
+        Pto1Grid = Pt1
+        Pto2Grid = Pt2
+        Pto3Grid = Pt3
+        Pto4Grid = Pt4
         x1 = XP(Pto1Grid)
         y1 = YP(Pto1Grid)
         x2 = XP(Pto2Grid)
