@@ -31,10 +31,10 @@ Public Class SovraccarichiForm
         If TipoSovracc = "VERTICALE" Then
             Dim ESTREMOPUNTO1 As Single = Single.NegativeInfinity
             Dim ESTREMOPUNTO2 As Single = Single.PositiveInfinity
-            Dim DeltaXPunto1 As Single
-            Dim DeltaXPunto2 As Single
-            DeltaXPunto1 = Val(TextQ1.Text)
-            DeltaXPunto2 = Val(TextQ2.Text)
+            Dim Q1 As Single
+            Dim Q2 As Single
+            Q1 = Val(TextQ1.Text)
+            Q2 = Val(TextQ2.Text)
             For i = 1 To NrElem
                 If ElSegnato(i) <> 0 Then
                     If XP(ELEM(i, 3)) < ESTREMOPUNTO2 Then
@@ -54,8 +54,8 @@ Public Class SovraccarichiForm
                     ' Vertical loads vary with x: q1 at the smallest XP of node 3, q2 at the
                     ' largest XP of node 5. With q1 = 10, q2 = 4 and x from 0 to 6, a node at x =
                     ' 3 gets 10 - 6/6*3 = 7.
-                    Sovracc1V(j) = DeltaXPunto1 - (DeltaXPunto1 - DeltaXPunto2) / DeltaX * (XP(ELEM(j, 3)) - ESTREMOPUNTO2)
-                    Sovracc2V(j) = DeltaXPunto1 - (DeltaXPunto1 - DeltaXPunto2) / DeltaX * (XP(ELEM(j, 5)) - ESTREMOPUNTO2)
+                    Sovracc1V(j) = Q1 - (Q1 - Q2) / DeltaX * (XP(ELEM(j, 3)) - ESTREMOPUNTO2)
+                    Sovracc2V(j) = Q1 - (Q1 - Q2) / DeltaX * (XP(ELEM(j, 5)) - ESTREMOPUNTO2)
                 End If
             Next
         End If
@@ -63,10 +63,10 @@ Salta:
         If TipoSovracc = "ORIZZONTALE" Then
             Dim ESTREMOPUNTO1 As Single = Single.PositiveInfinity
             Dim ESTREMOPUNTO2 As Single = Single.NegativeInfinity
-            Dim DeltaYPunto1 As Single
-            Dim DeltaYPunto2 As Single
-            DeltaYPunto1 = Val(TextQ1.Text)
-            DeltaYPunto2 = Val(TextQ2.Text)
+            Dim Q1 As Single
+            Dim Q2 As Single
+            Q1 = Val(TextQ1.Text)
+            Q2 = Val(TextQ2.Text)
             For i = 1 To NrElem
                 If ElSegnato(i) <> 0 Then
                     If YP(ELEM(i, 1)) < ESTREMOPUNTO1 Then
@@ -83,8 +83,8 @@ Salta:
                 If ElSegnato(j) <> 0 Then
                     ' Horizontal loads vary with y: q2 at the smallest YP of node 1, q1 at the
                     ' largest YP of node 3. The same numbers give 4 + 6/6*3 = 7 at y = 3.
-                    Sovracc1H(j) = DeltaYPunto2 + (DeltaYPunto1 - DeltaYPunto2) / DeltaX * (YP(ELEM(j, 3)) - ESTREMOPUNTO1)
-                    Sovracc2H(j) = DeltaYPunto2 + (DeltaYPunto1 - DeltaYPunto2) / DeltaX * (YP(ELEM(j, 1)) - ESTREMOPUNTO1)
+                    Sovracc1H(j) = Q2 + (Q1 - Q2) / DeltaX * (YP(ELEM(j, 3)) - ESTREMOPUNTO1)
+                    Sovracc2H(j) = Q2 + (Q1 - Q2) / DeltaX * (YP(ELEM(j, 1)) - ESTREMOPUNTO1)
                 End If
             Next
         End If
