@@ -35,14 +35,14 @@ Public Class ChangeXY
 
         PuntoCambiando = PuntoEvidente
 
-        Dim PtoNel As Integer
-        For PtoNel = 1 To NrElem
+        Dim El As Integer
+        For El = 1 To NrElem
             ' A point listed in column 2, 4, 6 or 8 of any element is not a corner, so the edit is
             ' refused.
-            If PuntoCambiando = ELEM(PtoNel, 2) Or PuntoCambiando = ELEM(PtoNel, 4) Or PuntoCambiando = ELEM(PtoNel, 6) Or PuntoCambiando = ELEM(PtoNel, 8) Then
+            If PuntoCambiando = ELEM(El, 2) Or PuntoCambiando = ELEM(El, 4) Or PuntoCambiando = ELEM(El, 6) Or PuntoCambiando = ELEM(El, 8) Then
                 GoTo P_NodeInside
             End If
-        Next PtoNel
+        Next El
         PtoSegnato(PuntoCambiando) = 0
         ' Zero means no point is selected; Val turns non-numeric text into 0.
         If PuntoCambiando <> 0 Then
