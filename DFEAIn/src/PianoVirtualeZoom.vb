@@ -511,12 +511,11 @@ Balla:
                 MsgBox("This type of element can't be divided")
                 GoTo Finite
             End If
-            ' For n = 1..4, 8 / 4 * n - 1 gives node slots 1, 3, 5 and 7 (for example, n = 3 gives
-            ' 5). These are the four nodes taken as the element's grid corners.
-            Pto1Grid = ELEM(ElementoSegnato, 8 / 4 * 1 - 1)
-            Pto2Grid = ELEM(ElementoSegnato, 8 / 4 * 2 - 1)
-            Pto3Grid = ELEM(ElementoSegnato, 8 / 4 * 3 - 1)
-            Pto4Grid = ELEM(ElementoSegnato, 8 / 4 * 4 - 1)
+            ' Node slots 1, 3, 5 and 7 are the four nodes taken as the element's grid corners.
+            Pto1Grid = ELEM(ElementoSegnato, 1)
+            Pto2Grid = ELEM(ElementoSegnato, 3)
+            Pto3Grid = ELEM(ElementoSegnato, 5)
+            Pto4Grid = ELEM(ElementoSegnato, 7)
             PtoSegnato(Pto1Grid) = -1
             PtoSegnato(Pto2Grid) = -1
             PtoSegnato(Pto3Grid) = -1
