@@ -18,7 +18,7 @@ Public Class FormMoreRowCols
             RadioOrizz_Click(sender, e)
             Exit Sub
         End If
-        Me.RadioVert.Text = True
+        Me.RadioVert.Checked = True
         TipoDivisioni = "VERT"
 
         Me.RadioVert.Text = "OK"
