@@ -4,7 +4,7 @@ Public Class PianoVirtualeZoom
 
     '---------------------------MOUSE!!! (Reset PrimoClick and NrClick sono attivi in DEFAIn)-
     Private Sub PianoVirtualeZoom_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click
-        Dim k1, Pbott2, Pbott1, Ptop1, PC, P1f As Integer
+        Dim k1, Pbott2, Nodo, Ptop1, PC, P1f As Integer
         Dim PSS, PZZ, XP1, YP1, XP2, YP2 As Single
         Dim Pto1 As Point
         Dim AppSing As Single
@@ -113,18 +113,18 @@ Public Class PianoVirtualeZoom
                     ' XP1..XP2 and within YP2..YP1. The Y bounds are reversed because the model's
                     ' Y runs opposite to screen Y.
                     For k1 = 1 To NrElem
-                        For PBott1 = 1 To 8
-                            If XP(ELEM(k1, PBott1)) < XP1 Then GoTo Ricicla6
-                        Next PBott1
-                        For PBott1 = 1 To 8
-                            If XP(ELEM(k1, PBott1)) > XP2 Then GoTo Ricicla6
-                        Next PBott1
-                        For PBott1 = 1 To 8
-                            If YP(ELEM(k1, PBott1)) > YP1 Then GoTo Ricicla6
-                        Next PBott1
-                        For PBott1 = 1 To 8
-                            If YP(ELEM(k1, PBott1)) < YP2 Then GoTo Ricicla6
-                        Next PBott1
+                        For Nodo = 1 To 8
+                            If XP(ELEM(k1, Nodo)) < XP1 Then GoTo Ricicla6
+                        Next Nodo
+                        For Nodo = 1 To 8
+                            If XP(ELEM(k1, Nodo)) > XP2 Then GoTo Ricicla6
+                        Next Nodo
+                        For Nodo = 1 To 8
+                            If YP(ELEM(k1, Nodo)) > YP1 Then GoTo Ricicla6
+                        Next Nodo
+                        For Nodo = 1 To 8
+                            If YP(ELEM(k1, Nodo)) < YP2 Then GoTo Ricicla6
+                        Next Nodo
 
                         '===> L'ELEMENTO È DENTRO!!!!
                         ElSegnato(k1) = -1
@@ -215,13 +215,13 @@ Ricicla8:
                 ' Every element reference to PBott2 is redirected to Ptop1, and PBott2 is left
                 ' with coordinates 0,0 rather than removed, so node numbering does not shift.
                 For k1 = 1 To NrElem
-                    For Pbott1 = 1 To 8
+                    For Nodo = 1 To 8
 
 
-                        If ELEM(k1, PBott1) = PBott2 Then
-                            ELEM(k1, PBott1) = Ptop1
+                        If ELEM(k1, Nodo) = PBott2 Then
+                            ELEM(k1, Nodo) = Ptop1
                         End If
-                    Next PBott1
+                    Next Nodo
                 Next k1
                 XP(PBott2) = 0
                 YP(PBott2) = 0
