@@ -4,7 +4,7 @@ Public Class Schede8
         ApriSchede()
     End Sub
 
-    Private Sub SchedeInputGEO_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub Schede8_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim I As Integer
         If NrStrati = 0 Then NrStrati = 1
         CriteriGEO = "UNICO"
