@@ -18,7 +18,7 @@ Public Class FormMoreRowCols
             RadioOrizz_Click(sender, e)
             Exit Sub
         End If
-        Me.RadioVert.Text = True
+        Me.RadioVert.Checked = True
         TipoDivisioni = "VERT"
 
         Me.RadioVert.Text = "OK"
@@ -63,8 +63,6 @@ Public Class FormMoreRowCols
 
         FEAInput.BringToFront()
 
-        ElemInAnalisi = ElemInAnalisi
-
     End Sub
 
     Private Sub FormMoreRowCols_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
@@ -88,7 +86,6 @@ Public Class FormMoreRowCols
     End Sub
 
     Private Sub FormMoreRowCols_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim io
         ' An empty TipoDivisioni makes Watch Selection refuse until a direction is chosen, and
         ' ElementoSegnato 0 means no element is picked yet.
         TipoDivisioni = ""
@@ -107,7 +104,6 @@ Public Class FormMoreRowCols
     End Sub
 
     Private Sub ButtonChiudi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonChiudi.Click
-        Dim i
 
 
         ElemInAnalisi = 0
@@ -126,7 +122,6 @@ Public Class FormMoreRowCols
 
     Private Sub ButtonRidefinisci_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonRidefinisci.Click
         Dim NuoviPunti As Integer
-        Dim i
 
         VisMesh = "SI"
         VisVincoli = "SI"

@@ -4,8 +4,8 @@ Public Class PianoVirtualeZoom
 
     '---------------------------MOUSE!!! (Reset PrimoClick and NrClick sono attivi in DEFAIn)-
     Private Sub PianoVirtualeZoom_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click
-        Dim i, k1, Ptop2, Pbott2, Pbott1, Ptop1, PC, P1f As Integer
-        Dim PSS, PZZ, ElDef, XP1, YP1, XP2, YP2 As Single
+        Dim k1, Pbott2, Nodo, Ptop1, PC, P1f As Integer
+        Dim PSS, PZZ, XP1, YP1, XP2, YP2 As Single
         Dim Pto1 As Point
         Dim AppSing As Single
 
@@ -113,18 +113,18 @@ Public Class PianoVirtualeZoom
                     ' XP1..XP2 and within YP2..YP1. The Y bounds are reversed because the model's
                     ' Y runs opposite to screen Y.
                     For k1 = 1 To NrElem
-                        For PBott1 = 1 To 8
-                            If XP(ELEM(k1, PBott1)) < XP1 Then GoTo Ricicla6
-                        Next PBott1
-                        For PBott1 = 1 To 8
-                            If XP(ELEM(k1, PBott1)) > XP2 Then GoTo Ricicla6
-                        Next PBott1
-                        For PBott1 = 1 To 8
-                            If YP(ELEM(k1, PBott1)) > YP1 Then GoTo Ricicla6
-                        Next PBott1
-                        For PBott1 = 1 To 8
-                            If YP(ELEM(k1, PBott1)) < YP2 Then GoTo Ricicla6
-                        Next PBott1
+                        For Nodo = 1 To 8
+                            If XP(ELEM(k1, Nodo)) < XP1 Then GoTo Ricicla6
+                        Next Nodo
+                        For Nodo = 1 To 8
+                            If XP(ELEM(k1, Nodo)) > XP2 Then GoTo Ricicla6
+                        Next Nodo
+                        For Nodo = 1 To 8
+                            If YP(ELEM(k1, Nodo)) > YP1 Then GoTo Ricicla6
+                        Next Nodo
+                        For Nodo = 1 To 8
+                            If YP(ELEM(k1, Nodo)) < YP2 Then GoTo Ricicla6
+                        Next Nodo
 
                         '===> L'ELEMENTO È DENTRO!!!!
                         ElSegnato(k1) = -1
@@ -215,13 +215,13 @@ Ricicla8:
                 ' Every element reference to PBott2 is redirected to Ptop1, and PBott2 is left
                 ' with coordinates 0,0 rather than removed, so node numbering does not shift.
                 For k1 = 1 To NrElem
-                    For Pbott1 = 1 To 8
+                    For Nodo = 1 To 8
 
 
-                        If ELEM(k1, PBott1) = PBott2 Then
-                            ELEM(k1, PBott1) = Ptop1
+                        If ELEM(k1, Nodo) = PBott2 Then
+                            ELEM(k1, Nodo) = Ptop1
                         End If
-                    Next PBott1
+                    Next Nodo
                 Next k1
                 XP(PBott2) = 0
                 YP(PBott2) = 0
@@ -364,7 +364,7 @@ Balla:
     End Sub
     Private Sub PianoVirtualeZoom_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
         Dim PC0, Pgrid, I As Integer
-        Dim ElDef, ZZ, XP1 As Single
+        Dim ElDef, XP1 As Single
         ReDim ElSegnato(NrElem + 1)
         If Nr4Pti = 0 Then ReDim PtoSegnato(NrPunti + 1)
         Operazione = "DoppioClick"
@@ -511,12 +511,11 @@ Balla:
                 MsgBox("This type of element can't be divided")
                 GoTo Finite
             End If
-            ' For n = 1..4, 8 / 4 * n - 1 gives node slots 1, 3, 5 and 7 (for example, n = 3 gives
-            ' 5). These are the four nodes taken as the element's grid corners.
-            Pto1Grid = ELEM(ElementoSegnato, 8 / 4 * 1 - 1)
-            Pto2Grid = ELEM(ElementoSegnato, 8 / 4 * 2 - 1)
-            Pto3Grid = ELEM(ElementoSegnato, 8 / 4 * 3 - 1)
-            Pto4Grid = ELEM(ElementoSegnato, 8 / 4 * 4 - 1)
+            ' Node slots 1, 3, 5 and 7 are the four nodes taken as the element's grid corners.
+            Pto1Grid = ELEM(ElementoSegnato, 1)
+            Pto2Grid = ELEM(ElementoSegnato, 3)
+            Pto3Grid = ELEM(ElementoSegnato, 5)
+            Pto4Grid = ELEM(ElementoSegnato, 7)
             PtoSegnato(Pto1Grid) = -1
             PtoSegnato(Pto2Grid) = -1
             PtoSegnato(Pto3Grid) = -1
@@ -595,9 +594,9 @@ Finite:
 
     End Sub
     Private Sub PianoVirtualeZoom_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        Dim k1, ElDef2, Pto2 As Integer
+        Dim k1 As Integer
         Dim CC As Color
-        Dim PC, PC1, PC2, Pto1, Pto6, Pto5, Pto4, Pto3, PC3 As Point
+        Dim Pto1, Pto6, Pto5 As Point
         LarghezzaForm = Me.Width
         AltezzaForm = Me.Height
 
