@@ -200,12 +200,12 @@ Public Class FEAInput
     End Sub
 
     Private Sub RunFEAToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RunFEAToolStripMenuItem.Click
-        ' Come il lanciatore: stile 1 finestra normale, 2 ridotta per NASCONDI
+        ' Come il lanciatore: finestra normale, ridotta per NASCONDI
         If OpzCalc <> "NASCONDI" Then
-            Shell("DSlopeCppSolver.exe", 1)
+            Shell("DSlopeCppSolver.exe", AppWinStyle.NormalFocus)
         End If
         If OpzCalc = "NASCONDI" Then
-            Shell("DSlopeCppSolver.exe", 2)
+            Shell("DSlopeCppSolver.exe", AppWinStyle.MinimizedFocus)
         End If
     End Sub
 End Class
