@@ -45,9 +45,8 @@ Module Modulo1
         Dim I, J As Integer, VarStringa As String, VarReale As Double
 
         '
-        Memorabilia = CurDir()
         Dim NomeFile As String
-        NomeFile = Memorabilia & "\" & FileAperto
+        NomeFile = CurDir() & "\" & FileAperto
         Dim KAnal As Integer
         KAnal = FreeFile()
         FileOpen(KAnal, NomeFile, OpenMode.Input)
@@ -127,10 +126,9 @@ Module Modulo1
         Dim VersioneInput As String
         VersioneInput = "OLD"
 
-        Memorabilia = CurDir()
         'File con OFFSET 
         Dim FileOffset As String
-        FileOffset = Memorabilia & "\Cont02.txt"
+        FileOffset = CurDir() & "\Cont02.txt"
         NomeFileDatiPendio = FileOffset
         Dim KAnal As Integer
         KAnal = FreeFile()
@@ -203,7 +201,7 @@ Module Modulo1
         '
         'FILE CON COORDINATE DEL PENDIO
         '
-        FileOffset = Memorabilia & "\0FEM.FEA"
+        FileOffset = CurDir() & "\0FEM.FEA"
         NomeFileDatiPendio = FileOffset
         NomeDiUnFile = FileOffset
         KAnal = FreeFile()
@@ -448,8 +446,7 @@ Module Modulo1
         '
 ApriDatiNuovaVersione:
         ' Both paths arrive here. 0fem.fea is reopened and read again from its first line.
-        Memorabilia = CurDir()
-        FileOffset = Memorabilia & "\0fem.fea"
+        FileOffset = CurDir() & "\0fem.fea"
         KAnal = FreeFile()
         FileOpen(KAnal, FileOffset, OpenMode.Input)
         '
@@ -740,8 +737,7 @@ FinDatiNuovaVersione:
         'Apri file CONT02.txt  per avere maggiorazioni fattore di sicurezza e 
         ' spostamenti massimi per visualizzazione
         '
-        Memorabilia = CurDir()
-        FileOffset = Memorabilia & "\Cont02.txt"
+        FileOffset = CurDir() & "\Cont02.txt"
         NomeFileDatiPendio = FileOffset
         KAnal = FreeFile()
         FileOpen(KAnal, FileOffset, OpenMode.Input)

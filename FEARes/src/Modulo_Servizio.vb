@@ -135,9 +135,8 @@ Uscita:
          FaseNr = 1
       End If
 
-      Memorabilia = CurDir()
       ' Str puts a leading space before a positive number, so phase 3 opens "FEMRES 3".
-      App_NomeFile = Memorabilia & "\FEMRES" & Str(FaseNr)
+      App_NomeFile = CurDir() & "\FEMRES" & Str(FaseNr)
       App_Lu = FreeFile()
 
       ' A missing result file makes FileOpen throw here.
