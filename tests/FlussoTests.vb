@@ -50,9 +50,9 @@ Public Class FlussoTests
         Dim Risultati = Global.FEA_Res.My.MyProject.Forms.Principale
         Risultati.Show()
         Application.DoEvents()
-        Assert.Equal(DFEAIn.ModElem.NrPunti, FEA_Res.Modulo1.NrPunti)
-        Assert.True(FEA_Res.Modulo1.FaseUlt >= 1)
-        Assert.True(FEA_Res.Modulo1.Y0.Skip(1).Take(FEA_Res.Modulo1.NrPunti).Min() < 0)
+        Assert.Equal(DFEAIn.ModElem.NrPunti, FEA_Res.ModuloDati.NrPunti)
+        Assert.True(FEA_Res.ModuloDati.FaseUlt >= 1)
+        Assert.True(FEA_Res.ModuloDati.Y0.Skip(1).Take(FEA_Res.ModuloDati.NrPunti).Min() < 0)
         Assert.Equal("DRY_SLOPE.FEM", FEA_Res.Modulo_Servizio.FileSemplice)
         Assert.Empty(Guardia.Visti)
     End Sub

@@ -1,7 +1,7 @@
 #Region "Imports"
 
-Imports FEA_Res.Modulo1
-Imports FEA_Res.Modulo1_Grafica
+Imports FEA_Res.ModuloDati
+Imports FEA_Res.ModuloGrafica
 Imports System.Drawing.Drawing2D
 #End Region
 

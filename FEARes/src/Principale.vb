@@ -592,7 +592,7 @@ Partial Public Class Principale
     End Sub
 
     Private Sub FileToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles FileToolStripMenuItem.Click
-        Modulo1.SottoTipoCalc = "XX"
+        ModuloDati.SottoTipoCalc = "XX"
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs)

@@ -1,5 +1,5 @@
-Imports FEA_Res.Modulo1_Grafica
-Imports FEA_Res.Modulo1
+Imports FEA_Res.ModuloGrafica
+Imports FEA_Res.ModuloDati
 
 Public Class ScalaSpostamenti
 

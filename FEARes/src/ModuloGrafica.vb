@@ -1,9 +1,9 @@
 Imports System.Math
-Imports FEA_Res.Modulo1
+Imports FEA_Res.ModuloDati
 Imports System.Drawing
 Imports System.Drawing.Drawing2D
 
-Module Modulo1_Grafica
+Module ModuloGrafica
 
     Public NrClick As Integer
     Public LavoroMouse As String

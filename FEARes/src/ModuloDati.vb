@@ -1,4 +1,4 @@
-Module Modulo1
+Module ModuloDati
 
     ''' <summary>
     ''' Phase arrays hold indices 0 to 11. Phases are numbered 1 to 11, and index 0 is unused.
