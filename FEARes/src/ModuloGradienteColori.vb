@@ -86,7 +86,7 @@ ByVal b As Byte) As Color
    Sub SCEGLICOLORE(ByVal CSI0 As Single, ByVal ETA0 As Single, ByVal ValFLocale() As Single, ByRef ColCalcolato As Color)
       Dim FattN, B, A, fungen, Fdis, APiu, AMeno, AppFun, Pi As Single
       Dim i As Integer
-      Dim GVERDE, GNERO, GROSSO As Integer
+      Dim GVERDE, GROSSO, GBLU As Integer
       A = CSI0
       B = ETA0
       AppFun = Math.Abs(FuMax - FuMin)
@@ -114,30 +114,30 @@ ByVal b As Byte) As Color
       ' Any positive interpolated value is drawn black whatever the range.
       If fungen > 0 Then
          GVERDE = 0
+         GBLU = 0
          GROSSO = 0
-         GNERO = 0
       ElseIf Fdis / AppFun <= 0.2 Then
          GVERDE = 0
-         GNERO = 0
-         GROSSO = 255
+         GROSSO = 0
+         GBLU = 255
 
       ElseIf Fdis / AppFun >= 0.995 Then
-         GNERO = 255
+         GROSSO = 255
          GVERDE = 0
-         GROSSO = 0
+         GBLU = 0
 
       ElseIf Fdis / AppFun <= 0.5 Then
          GVERDE = CInt((Fdis / AppFun) * 255 * 2)
-         GROSSO = CInt(255 - GVERDE)
-         GNERO = 0
-      ElseIf Fdis / AppFun > 0.5 Then
-         GNERO = (CInt((Fdis / AppFun) * 255) - 127) * 2
-         GVERDE = 509 - 2 * CInt((Fdis / AppFun) * 255)
+         GBLU = CInt(255 - GVERDE)
          GROSSO = 0
+      ElseIf Fdis / AppFun > 0.5 Then
+         GROSSO = (CInt((Fdis / AppFun) * 255) - 127) * 2
+         GVERDE = 509 - 2 * CInt((Fdis / AppFun) * 255)
+         GBLU = 0
 
       End If
 
-      ColCalcolato = Color.FromArgb(255, GNERO, GVERDE, GROSSO)
+      ColCalcolato = Color.FromArgb(255, GROSSO, GVERDE, GBLU)
 
    End Sub
 
