@@ -84,7 +84,7 @@ ByVal b As Byte) As Color
    ''' from index 1 to 8.
    ''' </summary>
    Sub SCEGLICOLORE(ByVal CSI0 As Single, ByVal ETA0 As Single, ByVal ValFLocale() As Single, ByRef ColCalcolato As Color)
-      Dim FattN, B, A, fungen, Fdis, APiu, AMeno, AppFun, Pi As Single
+      Dim FattN, B, A, fungen, Fdis, APiu, AMeno, AppFun, FattP As Single
       Dim i As Integer
       Dim GVERDE, GROSSO, GBLU As Integer
       A = CSI0
@@ -94,16 +94,16 @@ ByVal b As Byte) As Color
       APiu = 0.25 * (1 + B)
 
       FattN = 0.25 * (1 - A)
-      Pi = 0.25 * (1 + A)
+      FattP = 0.25 * (1 + A)
 
       Fun(1) = 4 * AMeno * FattN * (-A - B - 1)
       Fun(2) = 32 * AMeno * FattN * APiu
       Fun(3) = 4 * APiu * FattN * (-A + B - 1)
-      Fun(4) = 32 * FattN * Pi * APiu
-      Fun(5) = 4 * APiu * Pi * (A + B - 1)
-      Fun(6) = 32 * APiu * Pi * AMeno
-      Fun(7) = 4 * Pi * AMeno * (A - B - 1)
-      Fun(8) = 32 * FattN * Pi * AMeno
+      Fun(4) = 32 * FattN * FattP * APiu
+      Fun(5) = 4 * APiu * FattP * (A + B - 1)
+      Fun(6) = 32 * APiu * FattP * AMeno
+      Fun(7) = 4 * FattP * AMeno * (A - B - 1)
+      Fun(8) = 32 * FattN * FattP * AMeno
 
       fungen = 0
 
