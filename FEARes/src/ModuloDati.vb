@@ -1457,8 +1457,8 @@ FinecicloQL:
     ''' in Notepad.
     ''' </summary>
     Public Sub ScriviOutputSintetico()
-        Dim GoAhead As String
-        GoAhead = "     -------------------------------------------------------------------------------------"
+        Dim Separatore As String
+        Separatore = "     -------------------------------------------------------------------------------------"
         Dim LineaKKK, BaseStringa As String, Cnt As Single, I As Integer
         Dim VarReale As Single
         Cnt = 0
@@ -1480,7 +1480,7 @@ FinecicloQL:
         BaseStringa = "SynthOutput_" & LineaKKK & "_FEM.Text"
         Dim LineN As Single = 0
         Using writer As New System.IO.StreamWriter(BaseStringa)
-            writer.WriteLine(GoAhead)
+            writer.WriteLine(Separatore)
             writer.WriteLine(" ")
             LineaKKK = "     © EXAMPLE ENGINEERING LAB - 2012"
             writer.WriteLine(LineaKKK)
@@ -1555,7 +1555,7 @@ FinecicloQL:
             writer.WriteLine(LineaKKK)
             '
             writer.WriteLine(" ")
-            writer.WriteLine(GoAhead)
+            writer.WriteLine(Separatore)
             writer.WriteLine(" ")
             LineaKKK = "     GEOTECHNICAL DATA         "
             '
@@ -1613,7 +1613,7 @@ FinecicloQL:
                 writer.WriteLine(LineaKKK)
             Next I
             writer.WriteLine(" ")
-            writer.WriteLine(GoAhead)
+            writer.WriteLine(Separatore)
             writer.WriteLine(" ")
 
 
