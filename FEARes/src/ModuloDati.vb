@@ -804,8 +804,6 @@ FinDatiNuovaVersione:
         ' 0. Either way it is treated as all 11 phases.
         If FaseUlt = 0 Then FaseUlt = 11 '28 Marzo 2007
         '
-        Dim DataPauseProva123 As String
-        DataPauseProva123 = "Loads_On_Elements_NR_Loaded_Elements()"
         '
 
     End Sub
@@ -1478,7 +1476,6 @@ FinecicloQL:
         '
         '
         BaseStringa = "SynthOutput_" & LineaKKK & "_FEM.Text"
-        Dim LineN As Single = 0
         Using writer As New System.IO.StreamWriter(BaseStringa)
             writer.WriteLine(Separatore)
             writer.WriteLine(" ")
