@@ -712,18 +712,14 @@ Partial Public Class Principale
 
     Private Sub NextToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles NextToolStripMenuItem.Click
         ' toglie tutti gli spostamenti cumulati ai nodi
-        Dim UltimaFase As Integer
         Dim I As Integer
 
         ReDim X0(NrPunti + 1), Y0(NrPunti + 1), XCOR(NrPunti + 1), YCOR(NrPunti + 1)
-        Dim NomeFileZero As String
 
 
         ' Start/Restart goes back to phase 1. Reading the phase-1 file into both the reference
         ' arrays and XCOR/YCOR resets the displayed state to phase 1.
-        NomeFileZero = FileDiZero
         FaseLavoro = 1
-        UltimaFase = 4 * NrElem
         If Fase0 = 0 Then
             Fase0 = 1
         End If
@@ -737,8 +733,8 @@ Partial Public Class Principale
             XCOR(I) = 0
             YCOR(I) = 0
         Next I
-        ApriDatiDaFEM(NomeFileZero, X0, Y0, ValFunYeld, FunPuntiGauss)  ' Apre il file degli spostamenti cumulati
-        ApriDatiDaFEM(NomeFileZero, XCOR, YCOR, ValFunYeld, FunPuntiGauss)
+        ApriDatiDaFEM(FileDiZero, X0, Y0, ValFunYeld, FunPuntiGauss)  ' Apre il file degli spostamenti cumulati
+        ApriDatiDaFEM(FileDiZero, XCOR, YCOR, ValFunYeld, FunPuntiGauss)
 
 
         If TipoCalc = "SLOPE" Then
