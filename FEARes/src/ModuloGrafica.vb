@@ -265,7 +265,7 @@ loopa:
         Dim PointArray As Point()
 
         ColoreGriglia = Color.Black
-        If VisSuoli <> "SI" Then GoTo PippoNodo
+        If VisSuoli <> "SI" Then GoTo DisegnoMesh
 
         ' Elements have 8 nodes. Columns 1..8 of Elem are taken in order as polygon vertices, so
         ' they must run around the boundary.
@@ -349,7 +349,7 @@ loopa:
 
         Next
 
-PippoNodo:
+DisegnoMesh:
 
         If VisMesh <> "SI" Then GoTo NumeroNodi
 
