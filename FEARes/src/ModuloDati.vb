@@ -1546,7 +1546,7 @@ FinecicloQL:
 
 
             '
-            Dim Idx As Single = IFOS - 1
+            Dim Idx As Integer = IFOS - 1
             If IFOS = 1 Then Idx = 1
             LineaKKK = "     ACTUAL SLOPE SAFETY FACTOR      = " & Str(FOS(Idx))
             writer.WriteLine(LineaKKK)
