@@ -79,7 +79,7 @@ Public Class GraficoFsSpost
         pp.X = CInt(Xc * 3 / 4)
         pp.Y = CInt(Hali - Yc / 2)
         pa.X = Xc
-        pa.Y = CInt(Hali)
+        pa.Y = Hali
         Call DisLineaBlu(e.Graphics, pp, pa, 3)
         Parola = "Max Computed"
         pp.X = CInt(Xc * 1.25)

@@ -128,7 +128,7 @@ ByVal b As Byte) As Color
 
       ElseIf Fdis / AppFun <= 0.5 Then
          GVERDE = CInt((Fdis / AppFun) * 255 * 2)
-         GBLU = CInt(255 - GVERDE)
+         GBLU = 255 - GVERDE
          GROSSO = 0
       ElseIf Fdis / AppFun > 0.5 Then
          GROSSO = (CInt((Fdis / AppFun) * 255) - 127) * 2
