@@ -122,7 +122,6 @@ Module ModuloDati
     Public Sub Apridati0FEMFEA(ByRef NomeDiUnFile)
         Dim KK, NFailurePoint As String, I, J As Integer, RigaChiara, RigaVera, VarStringa, VarStringa1 As String, VarReale, VarReale1 As Single
         Dim InputStringa As String, VarInt As Integer
-        Dim Fm As OpenFileDialog = New OpenFileDialog()
         Dim VersioneInput As String
         VersioneInput = "OLD"
 
