@@ -84,9 +84,9 @@ ByVal b As Byte) As Color
    ''' from index 1 to 8.
    ''' </summary>
    Sub SCEGLICOLORE(ByVal CSI0 As Single, ByVal ETA0 As Single, ByVal ValFLocale() As Single, ByRef ColCalcolato As Color)
-      Dim FattN, B, A, fungen, Fdis, APiu, AMeno, AppFun, Pi As Single
+      Dim FattN, B, A, fungen, Fdis, APiu, AMeno, AppFun, FattP As Single
       Dim i As Integer
-      Dim GVERDE, GNERO, GROSSO As Integer
+      Dim GVERDE, GROSSO, GBLU As Integer
       A = CSI0
       B = ETA0
       AppFun = Math.Abs(FuMax - FuMin)
@@ -94,16 +94,16 @@ ByVal b As Byte) As Color
       APiu = 0.25 * (1 + B)
 
       FattN = 0.25 * (1 - A)
-      Pi = 0.25 * (1 + A)
+      FattP = 0.25 * (1 + A)
 
       Fun(1) = 4 * AMeno * FattN * (-A - B - 1)
       Fun(2) = 32 * AMeno * FattN * APiu
       Fun(3) = 4 * APiu * FattN * (-A + B - 1)
-      Fun(4) = 32 * FattN * Pi * APiu
-      Fun(5) = 4 * APiu * Pi * (A + B - 1)
-      Fun(6) = 32 * APiu * Pi * AMeno
-      Fun(7) = 4 * Pi * AMeno * (A - B - 1)
-      Fun(8) = 32 * FattN * Pi * AMeno
+      Fun(4) = 32 * FattN * FattP * APiu
+      Fun(5) = 4 * APiu * FattP * (A + B - 1)
+      Fun(6) = 32 * APiu * FattP * AMeno
+      Fun(7) = 4 * FattP * AMeno * (A - B - 1)
+      Fun(8) = 32 * FattN * FattP * AMeno
 
       fungen = 0
 
@@ -114,30 +114,30 @@ ByVal b As Byte) As Color
       ' Any positive interpolated value is drawn black whatever the range.
       If fungen > 0 Then
          GVERDE = 0
+         GBLU = 0
          GROSSO = 0
-         GNERO = 0
       ElseIf Fdis / AppFun <= 0.2 Then
          GVERDE = 0
-         GNERO = 0
-         GROSSO = 255
+         GROSSO = 0
+         GBLU = 255
 
       ElseIf Fdis / AppFun >= 0.995 Then
-         GNERO = 255
+         GROSSO = 255
          GVERDE = 0
-         GROSSO = 0
+         GBLU = 0
 
       ElseIf Fdis / AppFun <= 0.5 Then
          GVERDE = CInt((Fdis / AppFun) * 255 * 2)
-         GROSSO = CInt(255 - GVERDE)
-         GNERO = 0
-      ElseIf Fdis / AppFun > 0.5 Then
-         GNERO = (CInt((Fdis / AppFun) * 255) - 127) * 2
-         GVERDE = 509 - 2 * CInt((Fdis / AppFun) * 255)
+         GBLU = 255 - GVERDE
          GROSSO = 0
+      ElseIf Fdis / AppFun > 0.5 Then
+         GROSSO = (CInt((Fdis / AppFun) * 255) - 127) * 2
+         GVERDE = 509 - 2 * CInt((Fdis / AppFun) * 255)
+         GBLU = 0
 
       End If
 
-      ColCalcolato = Color.FromArgb(255, GNERO, GVERDE, GROSSO)
+      ColCalcolato = Color.FromArgb(255, GROSSO, GVERDE, GBLU)
 
    End Sub
 

@@ -1,9 +1,9 @@
 Imports System.Math
-Imports FEA_Res.Modulo1
+Imports FEA_Res.ModuloDati
 Imports System.Drawing
 Imports System.Drawing.Drawing2D
 
-Module Modulo1_Grafica
+Module ModuloGrafica
 
     Public NrClick As Integer
     Public LavoroMouse As String
@@ -265,7 +265,7 @@ loopa:
         Dim PointArray As Point()
 
         ColoreGriglia = Color.Black
-        If VisSuoli <> "SI" Then GoTo PippoNodo
+        If VisSuoli <> "SI" Then GoTo DisegnoMesh
 
         ' Elements have 8 nodes. Columns 1..8 of Elem are taken in order as polygon vertices, so
         ' they must run around the boundary.
@@ -349,7 +349,7 @@ loopa:
 
         Next
 
-PippoNodo:
+DisegnoMesh:
 
         If VisMesh <> "SI" Then GoTo NumeroNodi
 

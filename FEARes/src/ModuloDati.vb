@@ -1,4 +1,4 @@
-Module Modulo1
+Module ModuloDati
 
     ''' <summary>
     ''' Phase arrays hold indices 0 to 11. Phases are numbered 1 to 11, and index 0 is unused.
@@ -45,9 +45,8 @@ Module Modulo1
         Dim I, J As Integer, VarStringa As String, VarReale As Double
 
         '
-        Memorabilia = CurDir()
         Dim NomeFile As String
-        NomeFile = Memorabilia & "\" & FileAperto
+        NomeFile = CurDir() & "\" & FileAperto
         Dim KAnal As Integer
         KAnal = FreeFile()
         FileOpen(KAnal, NomeFile, OpenMode.Input)
@@ -123,14 +122,12 @@ Module Modulo1
     Public Sub Apridati0FEMFEA(ByRef NomeDiUnFile)
         Dim KK, NFailurePoint As String, I, J As Integer, RigaChiara, RigaVera, VarStringa, VarStringa1 As String, VarReale, VarReale1 As Single
         Dim InputStringa As String, VarInt As Integer
-        Dim Fm As OpenFileDialog = New OpenFileDialog()
         Dim VersioneInput As String
         VersioneInput = "OLD"
 
-        Memorabilia = CurDir()
         'File con OFFSET 
         Dim FileOffset As String
-        FileOffset = Memorabilia & "\Cont02.txt"
+        FileOffset = CurDir() & "\Cont02.txt"
         NomeFileDatiPendio = FileOffset
         Dim KAnal As Integer
         KAnal = FreeFile()
@@ -203,7 +200,7 @@ Module Modulo1
         '
         'FILE CON COORDINATE DEL PENDIO
         '
-        FileOffset = Memorabilia & "\0FEM.FEA"
+        FileOffset = CurDir() & "\0FEM.FEA"
         NomeFileDatiPendio = FileOffset
         NomeDiUnFile = FileOffset
         KAnal = FreeFile()
@@ -448,8 +445,7 @@ Module Modulo1
         '
 ApriDatiNuovaVersione:
         ' Both paths arrive here. 0fem.fea is reopened and read again from its first line.
-        Memorabilia = CurDir()
-        FileOffset = Memorabilia & "\0fem.fea"
+        FileOffset = CurDir() & "\0fem.fea"
         KAnal = FreeFile()
         FileOpen(KAnal, FileOffset, OpenMode.Input)
         '
@@ -740,8 +736,7 @@ FinDatiNuovaVersione:
         'Apri file CONT02.txt  per avere maggiorazioni fattore di sicurezza e 
         ' spostamenti massimi per visualizzazione
         '
-        Memorabilia = CurDir()
-        FileOffset = Memorabilia & "\Cont02.txt"
+        FileOffset = CurDir() & "\Cont02.txt"
         NomeFileDatiPendio = FileOffset
         KAnal = FreeFile()
         FileOpen(KAnal, FileOffset, OpenMode.Input)
@@ -808,8 +803,6 @@ FinDatiNuovaVersione:
         ' 0. Either way it is treated as all 11 phases.
         If FaseUlt = 0 Then FaseUlt = 11 '28 Marzo 2007
         '
-        Dim DataPauseProva123 As String
-        DataPauseProva123 = "Loads_On_Elements_NR_Loaded_Elements()"
         '
 
     End Sub
@@ -1461,8 +1454,8 @@ FinecicloQL:
     ''' in Notepad.
     ''' </summary>
     Public Sub ScriviOutputSintetico()
-        Dim GoAhead As String
-        GoAhead = "     -------------------------------------------------------------------------------------"
+        Dim Separatore As String
+        Separatore = "     -------------------------------------------------------------------------------------"
         Dim LineaKKK, BaseStringa As String, Cnt As Single, I As Integer
         Dim VarReale As Single
         Cnt = 0
@@ -1482,9 +1475,8 @@ FinecicloQL:
         '
         '
         BaseStringa = "SynthOutput_" & LineaKKK & "_FEM.Text"
-        Dim LineN As Single = 0
         Using writer As New System.IO.StreamWriter(BaseStringa)
-            writer.WriteLine(GoAhead)
+            writer.WriteLine(Separatore)
             writer.WriteLine(" ")
             LineaKKK = "     © EXAMPLE ENGINEERING LAB - 2012"
             writer.WriteLine(LineaKKK)
@@ -1553,13 +1545,13 @@ FinecicloQL:
 
 
             '
-            Dim Idx As Single = IFOS - 1
+            Dim Idx As Integer = IFOS - 1
             If IFOS = 1 Then Idx = 1
             LineaKKK = "     ACTUAL SLOPE SAFETY FACTOR      = " & Str(FOS(Idx))
             writer.WriteLine(LineaKKK)
             '
             writer.WriteLine(" ")
-            writer.WriteLine(GoAhead)
+            writer.WriteLine(Separatore)
             writer.WriteLine(" ")
             LineaKKK = "     GEOTECHNICAL DATA         "
             '
@@ -1617,7 +1609,7 @@ FinecicloQL:
                 writer.WriteLine(LineaKKK)
             Next I
             writer.WriteLine(" ")
-            writer.WriteLine(GoAhead)
+            writer.WriteLine(Separatore)
             writer.WriteLine(" ")
 
 
