@@ -17,7 +17,7 @@ Module ElementiFiniti
     Private ReadOnly XiG() As Double = {0, -1, -1, 1, 1}
     Private ReadOnly EtaG() As Double = {0, -1, 1, 1, -1}
 
-    ' Shape functions (as 002 ModuloGradienteColori) and their local derivatives.
+    ' Shape functions (as the viewer's ModuloGradienteColori) and their local derivatives.
     Sub Forma(Xi As Double, Eta As Double, N() As Double, DXi() As Double, DEta() As Double)
         For I = 1 To 8
             Dim A = XiN(I), B = EtaN(I)

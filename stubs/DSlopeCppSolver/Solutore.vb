@@ -138,7 +138,7 @@ Module Solutore
         End If
     End Sub
 
-    ' OUTFEMn.TXT as 002 Modulo1.ApriDatiDaFEM reads it; returns the phase's largest nodal displacement.
+    ' OUTFEMn.TXT as the viewer's ModuloDati.ApriDatiDaFEM reads it; returns the phase's largest nodal displacement.
     Function ScriviOUTFEM(Fase As Integer) As Double
         Dim R As New List(Of String) From {"FEA_Slope_Solver_Output_Phase_" & Fase, "Nr_Of_Equations", Str(NrEquaz),
             "Nr_Of_Nodes", Str(NrPunti), SLAN, "Displacements_(m)_Of_Free_Freedoms_In_Equation_Order"}
