@@ -1617,10 +1617,9 @@ FinecicloQL:
         End Using
         '
         Dim Comando As String
-        ' The quotes keep a path containing spaces as one argument. Style 1 shows Notepad in a
-        ' normal focused window.
+        ' The quotes keep a path containing spaces as one argument.
         Comando = "notepad.exe """ & BaseStringa & """"
-        Shell(Comando, 1)
+        Shell(Comando, AppWinStyle.NormalFocus)
 
     End Sub
     ''' <summary>
