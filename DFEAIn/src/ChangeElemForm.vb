@@ -29,8 +29,8 @@ Public Class ChangeElemForm
         If ElementoSegnato <= NrElem Then TextSoil.Text = Str(MatElem(ElementoSegnato))
         If ElementoSegnato > NrElem Then
             TextSoil.Text = ""
-            ' A nonzero NumeroLibero prefills the soil number, and Disposed resets it to 0.
-            If NumeroLibero <> 0 Then TextSoil.Text = Str(NumeroLibero)
+            ' A nonzero SuoloComune prefills the soil number, and Disposed resets it to 0.
+            If SuoloComune <> 0 Then TextSoil.Text = Str(SuoloComune)
             TextSurcharge.Text = ""
         End If
 
@@ -44,7 +44,7 @@ Public Class ChangeElemForm
         ModGrafica.Operazione = "Nulla"
         ModGrafica.ZOOMS = "Principale"
         ModGrafica.LavoroMouse = "Principale"
-        NumeroLibero = 0
+        SuoloComune = 0
     End Sub
 
 
@@ -61,7 +61,7 @@ Public Class ChangeElemForm
         If ElementoSegnato <= NrElem Then TextSoil.Text = Str(MatElem(ElementoSegnato))
         If ElementoSegnato > NrElem Then
             TextSoil.Text = ""
-            If NumeroLibero <> 0 Then TextSoil.Text = Str(NumeroLibero)
+            If SuoloComune <> 0 Then TextSoil.Text = Str(SuoloComune)
             TextSurcharge.Text = ""
         End If
     End Sub
@@ -90,7 +90,7 @@ Public Class ChangeElemForm
         ModGrafica.Operazione = "Nulla"
         ModGrafica.LavoroMouse = "Principale"
         ModGrafica.ZOOMS = "Principale"
-        ' Dispose fires the Disposed handler, which repeats these resets and zeros NumeroLibero.
+        ' Dispose fires the Disposed handler, which repeats these resets and zeros SuoloComune.
         Me.Dispose()
         FEAInput.Select()
         FEAInput.Refresh()

@@ -1,7 +1,7 @@
 Module ModVisual
     Public Primavolta As String
     Public ValorePrecInt As Integer, ValPrecSin As Single
-    Public NumeroLibero As Integer
+    Public SuoloComune As Integer
     Public ConfermaAzione As String
     Public TipoDivisioni As String
     Public ElemInAnalisi As Integer

@@ -108,7 +108,7 @@ Public Class PianoVirtualeZoom
                         AppSing = YP2 : YP2 = YP1 : YP1 = AppSing
                     End If
 
-                    NumeroLibero = 0
+                    SuoloComune = 0
                     ' An element counts as inside only when all eight of its nodes fall within
                     ' XP1..XP2 and within YP2..YP1. The Y bounds are reversed because the model's
                     ' Y runs opposite to screen Y.
@@ -129,11 +129,11 @@ Public Class PianoVirtualeZoom
                         '===> L'ELEMENTO È DENTRO!!!!
                         ElSegnato(k1) = -1
                         PC = PC + 1
-                        ' NumeroLibero keeps the material of the first boxed element and drops to
+                        ' SuoloComune keeps the material of the first boxed element and drops to
                         ' 0 as soon as another boxed element differs. Materials 3,3 leave 3;
                         ' materials 3,5 leave 0.
-                        If PC = 1 Then NumeroLibero = MatElem(k1)
-                        If NumeroLibero <> MatElem(k1) Then NumeroLibero = 0
+                        If PC = 1 Then SuoloComune = MatElem(k1)
+                        If SuoloComune <> MatElem(k1) Then SuoloComune = 0
 Ricicla6:
                     Next k1
                     For k1 = 1 To NrPunti
@@ -369,7 +369,7 @@ Balla:
         If Nr4Pti = 0 Then ReDim PtoSegnato(NrPunti + 1)
         Operazione = "DoppioClick"
         NrClick = 2
-        NumeroLibero = 0
+        SuoloComune = 0
         X1m = MousePosition.X - Me.Left - 10
         Y1m = MousePosition.Y - Me.Top - 29
         If ModoMouse = "SelPunto" Then
