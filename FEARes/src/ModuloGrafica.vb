@@ -12,7 +12,6 @@ Module ModuloGrafica
     Public ElementoSegnato As Integer
     Public XPuntoSottoOsservaz As Single
     Public YPuntoSottoOsservaz As Single
-    Public NumeroLibero
     Public PtoSegnato() As Integer
     Public Nr4Pti As Integer
     Public Pto1Grid As Integer
@@ -66,7 +65,6 @@ Module ModuloGrafica
     Public XCenter As Single
     Public YCenter As Single
 
-    Public ZZZ
 
 
     ''' <summary>
