@@ -142,12 +142,12 @@ Public Class EditorTests
         Avvia()
         Finestra.AddToolStripMenuItem.PerformClick()
         Forme.AddForm.PointButton.PerformClick()
-        For Each Punto In {"0 0", "20 0", "20 10", "0 10"}
+        For Each Punto In {"0 0", "20 0", "20 10", "0 10", "30 0", "30 5", "30 10"}
             Forme.AddPointForm.XBox.Text = Punto.Split(" "c)(0)
             Forme.AddPointForm.YBox.Text = Punto.Split(" "c)(1)
             Forme.AddPointForm.AddButton.PerformClick()
         Next
-        Assert.Equal(4, NrPunti)
+        Assert.Equal(7, NrPunti)
         Forme.AddForm.Visible = True
         Forme.AddForm.GridButton.PerformClick()
         Forme.AddGridForm.ButtonContinua.PerformClick()
@@ -161,10 +161,30 @@ Public Class EditorTests
         Forme.AddGridForm.ButtonAccetta.Enabled = True
         Forme.AddGridForm.ButtonAccetta.PerformClick()
         Assert.Equal(6, NrElem)
-        ' Twelve corners and seventeen midside nodes, with no empty or doubled point left over.
-        Assert.Equal(29, NrPunti)
+        ' Twelve corners and seventeen midside nodes, with no empty or doubled point left over, and
+        ' the three points placed for the next elements.
+        Assert.Equal(32, NrPunti)
         VisNodi = "SI" : VisVincoli = "SI"
         Assert.True(PixelDisegnati() > 100)
+        ' New Element on them, beside the mesh: (20,0) (30,0) (30,5) (20,5), then up to y 10.
+        Dim Mezzo = Enumerable.Range(1, NrPunti).First(Function(P) XP(P) = 20 And YP(P) = 5)
+        For Each Angoli In {({2, 5, 6, Mezzo}), ({Mezzo, 6, 7, 3})}
+            Forme.AddForm.Visible = True
+            Forme.AddForm.ElementButton.PerformClick()
+            Forme.AddElemForm.ButtonContinua.PerformClick()
+            Pto1Grid = Angoli(0) : Pto2Grid = Angoli(1) : Pto3Grid = Angoli(2) : Pto4Grid = Angoli(3) : Nr4Pti = 4
+            Forme.AddElemForm.Visible = True
+            Forme.AddElemForm.BoxTipoSuolo.Text = "1"
+            Forme.AddElemForm.ButtonAccetta.Enabled = True
+            Forme.AddElemForm.ButtonAccetta.PerformClick()
+        Next
+        Using Guardia As New GuardiaDialoghi()
+            Finestra.CheckMeshToolStripMenuItem.PerformClick()
+            Assert.Empty(Guardia.Visti)
+        End Using
+        Dim L = File.ReadAllLines("0FEM.FEA")
+        Assert.Equal({" 8", " 37"}, {Dopo(L, "Nr_Of_Elements"), Dopo(L, "Nr_Of_Nodes")})
+        Assert.Contains("30 10 1 1", Nodi(L))
     End Sub
 
     <Fact>

@@ -49,7 +49,7 @@ Public Class AddGridForm
         SalvataggioGrid(1)
         Dim z, Er As Integer
         Dim Somma As Single
-        Dim Pt1, Pt2, Pt3, Pt4, PuntoProblema, t As Integer
+        Dim Pt1, Pt2, Pt3, Pt4, PuntoProblema, t, PuntiPrima As Integer
         Dim x1, x2, x3, x4 As Single
         Dim V(4) As Single
         Dim y1, y2, y3, y4 As Single
@@ -109,6 +109,8 @@ Public Class AddGridForm
         Next
         ' No grid is built when every coordinate is zero.
         If Somma <> 0 Then
+            ' The grid's slots follow the points already there, which stay for later elements.
+            PuntiPrima = NrPunti
 
             ' A single column goes through the "01" routines; any other count uses the normal grid
             ' routines.
@@ -127,7 +129,7 @@ Public Class AddGridForm
             '''' Ridimensiono inoltre ElSegnato
             ReDim ElSegnato(NrElem + 1)
             Do
-                BeccaPunti(PuntoProblema)
+                BeccaPunti(PuntoProblema, PuntiPrima + 1)
                 If PuntoProblema < 0.5 Then Exit Do
                 Er = NrPunti - PuntoProblema
                 RidimSingleVettore(NrPunti + 1, Er + 1, XP, XP)

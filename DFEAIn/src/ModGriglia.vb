@@ -343,12 +343,12 @@ Module ModGriglia
     End Sub
 
     ''' <summary>
-    ''' Removes every point that no element references and shifts later points down. It stops early
-    ''' once all remaining points have coordinates summing to zero, and reports that tail as empty.
+    ''' Removes every point from IPuntoInizio on that no element references and shifts later points
+    ''' down. It stops early once all remaining points have coordinates summing to zero, and reports
+    ''' that tail as empty.
     ''' </summary>
-    Public Sub BeccaPunti(ByRef PuntiBeccati As Object)
+    Public Sub BeccaPunti(ByRef PuntiBeccati As Object, ByVal IPuntoInizio As Integer)
         Dim IPuntoRidotto As Integer
-        Dim IPuntoInizio As Integer
         Dim SommaCoord As Single
         Dim PuntiVuoti As Integer
         Dim Ipunto As Integer
@@ -357,7 +357,6 @@ Module ModGriglia
         Dim ISpezzato As Integer
 
         PuntiBeccati = 0
-        IPuntoInizio = 1
 lab1:
         ' The bound NrPunti is read once on entry, so after each removal the loop restarts through
         ' lab1 at the same index, which now holds the next point.
